@@ -1,0 +1,126 @@
+Partial Class frmShowMessage
+    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents btnOne As AutoCAD_Installer.LANLARELButton
+    Friend WithEvents txtMessage As System.Windows.Forms.TextBox
+    Friend WithEvents txtDetails As System.Windows.Forms.TextBox
+    Friend WithEvents btnDetails As AutoCAD_Installer.LANLARELButton
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.btnOne = New AutoCAD_Installer.LANLARELButton
+        Me.txtMessage = New System.Windows.Forms.TextBox
+        Me.txtDetails = New System.Windows.Forms.TextBox
+        Me.lblTitle = New System.Windows.Forms.Label
+        Me.btnDetails = New AutoCAD_Installer.LANLARELButton
+        Me.SuspendLayout()
+        '
+        'btnOne
+        '
+        Me.btnOne.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnOne.BackColor = System.Drawing.SystemColors.Control
+        Me.btnOne.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Blue
+        Me.btnOne.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
+        Me.btnOne.Location = New System.Drawing.Point(432, 64)
+        Me.btnOne.Name = "btnOne"
+        Me.btnOne.Size = New System.Drawing.Size(90, 21)
+        Me.btnOne.TabIndex = 0
+        Me.btnOne.Text = "OK"
+        '
+        'txtMessage
+        '
+        Me.txtMessage.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtMessage.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.txtMessage.Location = New System.Drawing.Point(8, 64)
+        Me.txtMessage.Multiline = True
+        Me.txtMessage.Name = "txtMessage"
+        Me.txtMessage.ReadOnly = True
+        Me.txtMessage.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtMessage.Size = New System.Drawing.Size(416, 112)
+        Me.txtMessage.TabIndex = 3
+        Me.txtMessage.Text = ""
+        '
+        'txtDetails
+        '
+        Me.txtDetails.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtDetails.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.txtDetails.Location = New System.Drawing.Point(8, 184)
+        Me.txtDetails.Multiline = True
+        Me.txtDetails.Name = "txtDetails"
+        Me.txtDetails.ReadOnly = True
+        Me.txtDetails.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtDetails.Size = New System.Drawing.Size(512, 0)
+        Me.txtDetails.TabIndex = 4
+        Me.txtDetails.Text = ""
+        Me.txtDetails.Visible = False
+        '
+        'lblTitle
+        '
+        Me.lblTitle.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblTitle.BackColor = System.Drawing.Color.Transparent
+        Me.lblTitle.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTitle.Location = New System.Drawing.Point(8, 16)
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Size = New System.Drawing.Size(512, 32)
+        Me.lblTitle.TabIndex = 5
+        Me.lblTitle.Text = "Title"
+        Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'btnDetails
+        '
+        Me.btnDetails.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnDetails.BackColor = System.Drawing.SystemColors.Control
+        Me.btnDetails.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Grey
+        Me.btnDetails.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
+        Me.btnDetails.Location = New System.Drawing.Point(432, 112)
+        Me.btnDetails.Name = "btnDetails"
+        Me.btnDetails.Size = New System.Drawing.Size(90, 21)
+        Me.btnDetails.TabIndex = 6
+        Me.btnDetails.Text = "Details >>"
+        '
+        'frmShowMessage
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.ClientSize = New System.Drawing.Size(528, 182)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.btnDetails)
+        Me.Controls.Add(Me.lblTitle)
+        Me.Controls.Add(Me.txtDetails)
+        Me.Controls.Add(Me.txtMessage)
+        Me.Controls.Add(Me.btnOne)
+        Me.Name = "frmShowMessage"
+        Me.ShowInTaskbar = False
+        Me.Text = "TORVEDOR Message"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,8 @@
+Partial Friend Class frmManageDesign
+    Inherits Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+End Class
