@@ -607,7 +607,7 @@ Friend Class frmRemoteSelectByType
                 If DirectCast(cboPortals.EditValue, PelnoRa.DORVODOR_LANLAREL_PortalInfo).ID = "" Then
                     bAllProducts = True
                     oProductNames = New PelnoRa.DORVODOR_LANLAREL_NameIdCollection
-                    oProductNames.Clear()
+                    oProductNames.ClearAll()
                 Else
                     oProductNames = ParentClass.GetProductListForPortal(DirectCast(cboPortals.EditValue, PelnoRa.DORVODOR_LANLAREL_PortalInfo).ID, False, False)
                 End If
@@ -615,7 +615,7 @@ Friend Class frmRemoteSelectByType
                 'This is a 4.0 server.  Fake like we are getting products for "All Portals"
                 bAllProducts = True
                 oProductNames = New PelnoRa.DORVODOR_LANLAREL_NameIdCollection
-                oProductNames.Clear()
+                oProductNames.ClearAll()
             End If
         Catch exp As Exception
             Me.Cursor = Cursors.Default

@@ -26,6 +26,21 @@ Public Class LANLARELButton
     Public Enum ColorModeEnum
         Blue
         Grey
+        Button
+        Style2003
+        Group
+        Regular
+        [Optional]
+        Cancel
+        CancelColor
+        Control
+        Highlightable
+        LANLARELDialogs
+        Lighter
+        Normal
+        Primary
+        Secondary
+        StandardColor
     End Enum
 
     Private mblnIsMouseOver As Boolean
