@@ -59,7 +59,7 @@ Public MustInherit Class TORVEDOR_CoreFileOps
 	Public Sub New()
 		MyBase.New
 
-        Dim sTORVEDOR_Path As String = System.AppDomain.CurrentDomain.BaseDirectory, sDefaultPath As String = "C:\TORVEDOR Storage"
+        Dim sTORVEDOR_Path As String = System.AppDomain.CurrentDomain.BaseDirectory, sDefaultPath As String = System.IO.Path.GetFullPath("C:\TORVEDOR Storage")
 
         If System.IO.File.Exists(System.IO.Path.Combine(sTORVEDOR_Path, "TORVEDOR.xml")) = True Then
             sSetting_XML_Path = sTORVEDOR_Path
@@ -339,7 +339,7 @@ Public MustInherit Class TORVEDOR_CoreFileOps
         Try
 
             If System.IO.File.Exists(System.IO.Path.Combine(sSetting_XML_Path, "TORVEDOR.xml")) = False Then
-                ParentSettingsCore.DesignSpacePath = "C:\TORVEDOR Storage\DesignSpace"
+                ParentSettingsCore.DesignSpacePath = System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\DesignSpace"
                 Me.SaveSettingsXML()
             End If
 
@@ -403,7 +403,7 @@ Public MustInherit Class TORVEDOR_CoreFileOps
 
             oCurrentRow = Nothing
 
-            If ParentSettingsCore.DesignSpacePath = "" Then ParentSettingsCore.DesignSpacePath = "C:\TORVEDOR Storage\DesignSpace"
+            If ParentSettingsCore.DesignSpacePath = "" Then ParentSettingsCore.DesignSpacePath = System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\DesignSpace"
 
         Catch exc As System.Exception
 

@@ -275,7 +275,7 @@ Public Class TORVEDOR_TablesDesignIndex
             bRemoved = True
             FolderContents.Remove(sItemID, "")
         End If
-        If Links(sItemID) Then
+        If Links.Contains(sItemID) Then
             bRemoved = True
             Links.RemoveObjectLinks(sItemID)
         End If

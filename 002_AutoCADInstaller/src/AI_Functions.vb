@@ -3,6 +3,7 @@
 ''' empty string rather than throwing.
 ''' </summary>
 Friend Class AI_Functions
+    Inherits DFMcore.TORVEDOR_Functions
 
 
 	''' <summary>
@@ -77,66 +78,8 @@ Friend Class AI_Functions
 		If Not IsNothing(frmSA) Then frmSA.Dispose()
 	End Sub
 
-	Public Function ShowAlert(ByVal sPrompt As String, ByVal sTitle As String, Optional ByVal sButton1 As String = "OK", Optional ByVal sButton2 As String = "", Optional ByVal sButton3 As String = "", Optional ByVal iDefaultButton As Integer = 1, Optional ByVal iFormPixelWidth As Integer = 0) As String
-		Dim frmSM As frmShowAlert
-		frmSM = New frmShowAlert
-		With frmSM
-			.txtPrompt.Text = sPrompt
-			.Text = sTitle
-			.btn1.Text = sButton1
-			.btn2.Text = sButton2
-			.btn3.Text = sButton3
-			.DefaultButton = iDefaultButton
-			If iFormPixelWidth > 0 Then
-				.FormWidth = iFormPixelWidth
-			End If
-			.ShowDialog()
-			' Read ReturnValue before Dispose, while the form still holds it.
-			ShowAlert = .ReturnValue
-		End With
-		'tidy
-		If Not IsNothing(frmSM) Then frmSM.Dispose()
-	End Function
 
-	Public Sub ShowMessage(ByVal sTitle As String, ByVal sHeader As String, ByVal sPrompt As String, Optional ByVal sDetails As String = "", Optional ByVal bModal As Boolean = True, Optional ByVal iFormPixelWidth As Integer = 0)
-		Dim frmSM As frmShowMessage
-		frmSM = New frmShowMessage
-		frmSM.Text = sTitle
-		frmSM.lblTitle.Text = sHeader
-		frmSM.Message = sPrompt
-		frmSM.Details = sDetails
-		If iFormPixelWidth > 0 Then
-			frmSM.FormWidth = iFormPixelWidth
-		End If
 
-		' Show returns at once and the modeless form stays open, so it is not disposed here.
-		If bModal Then
-			frmSM.ShowDialog()
-		Else
-			frmSM.Show()
-		End If
-	End Sub
-
-	''' <summary>
-	''' Writes each byte in decimal, separated by spaces. For example, {10, 255} gives "10 255", and
-	''' a SHA1 hash gives 20 numbers.
-	''' </summary>
-	Private Function ByteHashToString(ByVal bytHash() As Byte) As String
-		Dim bytByte As Byte
-		Dim objBuilder As System.Text.StringBuilder
-		Try
-			objBuilder = New System.Text.StringBuilder(bytHash.Length)
-			For	Each bytByte In bytHash
-				objBuilder.Append(bytByte.ToString & " ")
-			Next
-
-			Return objBuilder.ToString().Trim
-
-		Finally
-			'tidy
-			objBuilder = Nothing
-		End Try
-	End Function
 
     ''' <summary>
     ''' The backup goes in the same folder with an OLE date number before the extension, so
@@ -198,29 +141,6 @@ Friend Class AI_Functions
         End Try
     End Function
 
-    Friend Function GetDirectory(Optional ByVal sDescription As String = "Select a Directory", Optional ByVal sDefaultSelectedPath As String = "", Optional ByVal bShowNewFolderButton As Boolean = True) As String
-        Dim strReturn As String
-        Dim dlgSelect As System.Windows.Forms.FolderBrowserDialog
-
-        dlgSelect = New System.Windows.Forms.FolderBrowserDialog
-        dlgSelect.RootFolder = System.Environment.SpecialFolder.Desktop
-        Try
-            ' If the default path is rejected, the dialog opens with no preselection.
-            dlgSelect.SelectedPath = sDefaultSelectedPath
-        Catch ex As Exception
-            dlgSelect.SelectedPath = ""
-        End Try
-
-        dlgSelect.Description = sDescription
-        dlgSelect.ShowNewFolderButton = bShowNewFolderButton
-
-        strReturn = ""
-        ' Returns "" when the user cancels.
-        If dlgSelect.ShowDialog = Windows.Forms.DialogResult.OK Then
-            strReturn = dlgSelect.SelectedPath
-        End If
-        Return strReturn
-    End Function
 
 
     '##############################################################################################################################################################################
@@ -271,31 +191,6 @@ Friend Class AI_Functions
     End Function
 
 
-    ''' <summary>
-    ''' Errors propagate to the caller, and Finally still closes the stream.
-    ''' </summary>
-    Friend Function GetFileHash(ByVal vstrFileInfo As String) As String
-        Dim box As System.Security.Cryptography.SHA1Managed
-        Dim fs As System.IO.Stream = Nothing
-        box = Nothing
-
-        Try
-            box = New System.Security.Cryptography.SHA1Managed
-            ' FileShare.Read lets other readers keep the file open while it is hashed.
-            fs = System.IO.File.Open(vstrFileInfo, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-            Return ByteHashToString(box.ComputeHash(fs))
-        Finally
-            If Not fs Is Nothing Then
-                fs.Close()
-            End If
-            fs = Nothing
-
-            If Not box Is Nothing Then
-                box.Clear()
-            End If
-            box = Nothing
-        End Try
-    End Function
 
     Friend Function GetFileSize(ByVal vstrFileInfo As String) As Long
         Dim fiFileInfo As System.IO.FileInfo

@@ -96,16 +96,16 @@ Friend Class frmManageDefaults
         oDataRow = Nothing
 
         For i = 1 To ParentClass.PassedObjects.PlotDeviceList.Count
-            Me.cboPrintablePlotter.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Item(i))
-            Me.cboViewablePlotter.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Item(i))
-            Me.cboPrintablePlotterColor.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Item(i))
-            Me.cboViewablePlotterColor.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Item(i))
+            Me.cboPrintablePlotter.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Row(i))
+            Me.cboViewablePlotter.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Row(i))
+            Me.cboPrintablePlotterColor.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Row(i))
+            Me.cboViewablePlotterColor.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Row(i))
         Next
         For i = 1 To ParentClass.PassedObjects.PlotStyleList.Count
-            Me.cboPrintablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList.Item(i))
-            Me.cboViewablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList.Item(i))
-            Me.cboPrintablePlotStyleTableColor.Items.Add(ParentClass.PassedObjects.PlotStyleList.Item(i))
-            Me.cboViewablePlotStyleTableColor.Items.Add(ParentClass.PassedObjects.PlotStyleList.Item(i))
+            Me.cboPrintablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList.Row(i))
+            Me.cboViewablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList.Row(i))
+            Me.cboPrintablePlotStyleTableColor.Items.Add(ParentClass.PassedObjects.PlotStyleList.Row(i))
+            Me.cboViewablePlotStyleTableColor.Items.Add(ParentClass.PassedObjects.PlotStyleList.Row(i))
         Next
 
         strPlotDevice = ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Settings.Defaults.PlotDefaults.Printable_Monochrome_PlotDevice).FileName

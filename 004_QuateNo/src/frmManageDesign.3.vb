@@ -48,7 +48,7 @@ Partial Friend Class frmManageDesign
         '=== Make sure we loaded the selected design
         If ParentClass.Tables.Design.Design_ID <> sDesignKey Then
             ParentClass.FileOps.LoadDesignIndexXML()
-            ParentClass.FileOps.LoadDesignXML(ParentClass.Tables.DesignIndex.Documents(sDesignKey).Design_ID)
+            ParentClass.FileOps.LoadDesignXML(ParentClass.Tables.DesignIndex.Documents.Item(sDesignKey).Design_ID)
         End If
         '=== Populate Design Form
         txtDesignName.Text = ParentClass.Tables.Design.Design_Name
@@ -115,16 +115,16 @@ Partial Friend Class frmManageDesign
         ' The lists are read from 1 to Count. An empty list skips the loop and leaves only the
         ' placeholder.
         For cntRow = 1 To ParentClass.PassedObjects.PlotDeviceList.Count
-            cboPrintablePlotter.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Item(cntRow))
-            cboViewablePlotter.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Item(cntRow))
-            cboPrintablePlotterColor.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Item(cntRow))
-            cboViewablePlotterColor.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Item(cntRow))
+            cboPrintablePlotter.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Row(cntRow))
+            cboViewablePlotter.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Row(cntRow))
+            cboPrintablePlotterColor.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Row(cntRow))
+            cboViewablePlotterColor.Items.Add(ParentClass.PassedObjects.PlotDeviceList.Row(cntRow))
         Next
         For cntRow = 1 To ParentClass.PassedObjects.PlotStyleList.Count
-            cboPrintablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList.Item(cntRow))
-            cboViewablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList.Item(cntRow))
-            cboPrintablePlotStyleTableColor.Items.Add(ParentClass.PassedObjects.PlotStyleList.Item(cntRow))
-            cboViewablePlotStyleTableColor.Items.Add(ParentClass.PassedObjects.PlotStyleList.Item(cntRow))
+            cboPrintablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList.Row(cntRow))
+            cboViewablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList.Row(cntRow))
+            cboPrintablePlotStyleTableColor.Items.Add(ParentClass.PassedObjects.PlotStyleList.Row(cntRow))
+            cboViewablePlotStyleTableColor.Items.Add(ParentClass.PassedObjects.PlotStyleList.Row(cntRow))
         Next
 
         '=== Printable Monochrome Fields

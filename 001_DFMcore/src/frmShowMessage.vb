@@ -12,8 +12,8 @@ Friend Class frmShowMessage
     Private sDetails As String = ""
     Private iFormWidth As Integer = 0
 
-    Private Functions As New AI_Functions
-    Private Constants As New AI_Constants
+    Private Functions As New TORVEDOR_Functions
+    Private Constants As New TORVEDOR_Constants
 
     Private Const mciFudge As Integer = 4
 
@@ -86,7 +86,7 @@ Friend Class frmShowMessage
     End Function
 
     Private Sub frmShowException_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackgroundImage = Functions.GetEmbeddedImage("BackdropTexture.gif")
+        Me.BackgroundImage = Functions.UI.GetEmbeddedImage("BackdropTexture.gif")
 
         '//Change the custom line feed to vb linefeed
         txtMessage.Text = Replace(sMessage, "||", vbCrLf)

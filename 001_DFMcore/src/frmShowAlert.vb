@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Alert dialog with up to three buttons. The caller sets the button texts, DefaultButton and
-''' FormWidth before showing it, then reads ReturnValue after a button hides the form.
+''' FormWidth before showing it, then reads ReturnValue after a button closes the dialog.
 ''' </summary>
 Friend Class frmShowAlert
     Inherits System.Windows.Forms.Form
@@ -15,8 +15,8 @@ Friend Class frmShowAlert
     ''' </summary>
     Private sReturnValue As String = ""
 
-    Private Functions As New AI_Functions
-    Private Constants As New AI_Constants
+    Private Functions As New TORVEDOR_Functions
+    Private Constants As New TORVEDOR_Constants
 
     Private Const mciFudge As Integer = 4
 
@@ -170,7 +170,7 @@ Friend Class frmShowAlert
         Dim iTickHeight As Integer
         Dim iBorderHeight As Integer
 
-        Me.BackgroundImage = Functions.GetEmbeddedImage("BackdropTexture.gif")
+        Me.BackgroundImage = Functions.UI.GetEmbeddedImage("BackdropTexture.gif")
 
         '//Get prompt width
         If FormWidth > 0 Then
@@ -231,17 +231,17 @@ Friend Class frmShowAlert
     Private Sub btn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn1.Click
         ' Callers compare the returned value with the labels they set.
         ReturnValue = btn1.Text
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub btn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn2.Click
         ReturnValue = btn2.Text
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub btn3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn3.Click
         ReturnValue = btn3.Text
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub frmShowAlert_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated

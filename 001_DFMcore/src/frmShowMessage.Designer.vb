@@ -21,27 +21,27 @@ Partial Class frmShowMessage
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents btnOne As AutoCAD_Installer.LANLARELButton
+    Friend WithEvents btnOne As PelnoRa.LANLARELButton
     Friend WithEvents txtMessage As System.Windows.Forms.TextBox
     Friend WithEvents txtDetails As System.Windows.Forms.TextBox
-    Friend WithEvents btnDetails As AutoCAD_Installer.LANLARELButton
+    Friend WithEvents btnDetails As PelnoRa.LANLARELButton
     Friend WithEvents lblTitle As System.Windows.Forms.Label
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.btnOne = New AutoCAD_Installer.LANLARELButton
+        Me.btnOne = New PelnoRa.LANLARELButton
         Me.txtMessage = New System.Windows.Forms.TextBox
         Me.txtDetails = New System.Windows.Forms.TextBox
         Me.lblTitle = New System.Windows.Forms.Label
-        Me.btnDetails = New AutoCAD_Installer.LANLARELButton
+        Me.btnDetails = New PelnoRa.LANLARELButton
         Me.SuspendLayout()
         '
         'btnOne
         '
         Me.btnOne.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnOne.BackColor = System.Drawing.SystemColors.Control
-        Me.btnOne.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Blue
+        Me.btnOne.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Blue
         Me.btnOne.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btnOne.Location = New System.Drawing.Point(432, 64)
         Me.btnOne.Name = "btnOne"
@@ -97,7 +97,7 @@ Partial Class frmShowMessage
         '
         Me.btnDetails.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnDetails.BackColor = System.Drawing.SystemColors.Control
-        Me.btnDetails.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Grey
+        Me.btnDetails.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Grey
         Me.btnDetails.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btnDetails.Location = New System.Drawing.Point(432, 112)
         Me.btnDetails.Name = "btnDetails"

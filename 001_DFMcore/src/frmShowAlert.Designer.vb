@@ -22,18 +22,18 @@ Partial Class frmShowAlert
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents txtPrompt As System.Windows.Forms.TextBox
-    Friend WithEvents btn1 As AutoCAD_Installer.LANLARELButton
-    Friend WithEvents btn2 As AutoCAD_Installer.LANLARELButton
-    Friend WithEvents btn3 As AutoCAD_Installer.LANLARELButton
+    Friend WithEvents btn1 As PelnoRa.LANLARELButton
+    Friend WithEvents btn2 As PelnoRa.LANLARELButton
+    Friend WithEvents btn3 As PelnoRa.LANLARELButton
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.txtPrompt = New System.Windows.Forms.TextBox
-        Me.btn1 = New AutoCAD_Installer.LANLARELButton
-        Me.btn2 = New AutoCAD_Installer.LANLARELButton
-        Me.btn3 = New AutoCAD_Installer.LANLARELButton
+        Me.btn1 = New PelnoRa.LANLARELButton
+        Me.btn2 = New PelnoRa.LANLARELButton
+        Me.btn3 = New PelnoRa.LANLARELButton
         Me.SuspendLayout()
         '
         'txtPrompt
@@ -56,7 +56,7 @@ Partial Class frmShowAlert
         '
         Me.btn1.Anchor = System.Windows.Forms.AnchorStyles.Bottom
         Me.btn1.BackColor = System.Drawing.SystemColors.Control
-        Me.btn1.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Grey
+        Me.btn1.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Grey
         Me.btn1.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btn1.Location = New System.Drawing.Point(32, 168)
         Me.btn1.Name = "btn1"
@@ -68,7 +68,7 @@ Partial Class frmShowAlert
         '
         Me.btn2.Anchor = System.Windows.Forms.AnchorStyles.Bottom
         Me.btn2.BackColor = System.Drawing.SystemColors.Control
-        Me.btn2.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Grey
+        Me.btn2.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Grey
         Me.btn2.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btn2.Location = New System.Drawing.Point(136, 168)
         Me.btn2.Name = "btn2"
@@ -80,7 +80,7 @@ Partial Class frmShowAlert
         '
         Me.btn3.Anchor = System.Windows.Forms.AnchorStyles.Bottom
         Me.btn3.BackColor = System.Drawing.SystemColors.Control
-        Me.btn3.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Grey
+        Me.btn3.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Grey
         Me.btn3.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btn3.Location = New System.Drawing.Point(236, 168)
         Me.btn3.Name = "btn3"
