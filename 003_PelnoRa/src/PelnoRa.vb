@@ -507,6 +507,11 @@ Public Class DORVODOR_Proxy_Constants
     Public Const DORVODOR_Report_PopularDownloads As String = "PopularDownloads"
     Public Const DORVODOR_Report_TransactionsByUser As String = "TransactionsByUser"
 
+    'DORVODOR remoting services: the URI of each well-known object under the server URL
+    Public Const DORVODOR_Service_LANLAREL As String = "LANLAREL.rem"
+    Public Const DORVODOR_Service_FileUpload As String = "FileUpload.rem"
+    Public Const DORVODOR_Service_FileDownload As String = "FileDownload.rem"
+
 End Class
 
 ''' <summary>
