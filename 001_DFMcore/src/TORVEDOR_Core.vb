@@ -8,6 +8,7 @@ Public MustInherit Class TORVEDOR_Core
 
     Private oParentSettingsCore As TORVEDOR_CoreSettings
     Private oParentFileOpsCore As TORVEDOR_CoreFileOps
+    Private oRemote As TORVEDOR_Remote
 
     Protected Property ParentSettingsCore() As TORVEDOR_CoreSettings
         Get
@@ -25,5 +26,15 @@ Public MustInherit Class TORVEDOR_Core
         Set(ByVal value As TORVEDOR_CoreFileOps)
             oParentFileOpsCore = value
         End Set
+    End Property
+
+    ''' <summary>
+    ''' The document server's client, joined to these settings and the key; made on first use.
+    ''' </summary>
+    Protected ReadOnly Property Remote() As TORVEDOR_Remote
+        Get
+            If oRemote Is Nothing Then oRemote = New TORVEDOR_Remote(ParentSettingsCore, sTORVEDORCoreDllHash)
+            Return oRemote
+        End Get
     End Property
 End Class

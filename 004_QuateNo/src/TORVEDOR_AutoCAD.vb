@@ -335,7 +335,7 @@ Public NotInheritable Class TORVEDOR_AutoCAD
                 End Select
             End If
             Dim sDesignPath As String = FileOps.DesignSpacePath & RelativeDesignPath(oResult.NewDesignID)
-            UnZip("C:\TORVEDOR Storage\Temp\" & oResult.CachedFile, sDesignPath, EncryptText(oResult.Item.ID, sKey))
+            UnZip(System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\Temp\" & oResult.CachedFile, sDesignPath, EncryptText(oResult.Item.ID, sKey))
             ' The .DesignID marker written at check-in comes back inside the archive. It is
             ' deleted so it does not stay in the checked-out design.
             Dim sFiles() As String = System.IO.Directory.GetFiles(sDesignPath, "*.DesignID")
@@ -398,7 +398,7 @@ Public NotInheritable Class TORVEDOR_AutoCAD
             FileOps.SaveDesignIndexXML()
             ' The cached download is deleted only on success. After an exception it stays in the
             ' temp folder.
-            File.Delete("C:\TORVEDOR Storage\Temp\" & oResult.CachedFile)
+            File.Delete(System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\Temp\" & oResult.CachedFile)
             Return oResult
         Catch ex As Exception
             DFMex.ThrowEx(New Exception("TORVEDOR_029, Error while checking document out of LANLAREL.  Contact your administrator." & vbCrLf & ex.Message & vbCrLf, ex))

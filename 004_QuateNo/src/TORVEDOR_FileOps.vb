@@ -719,12 +719,12 @@ Public Class TORVEDOR_FileOps
         Dim oDS As New DataSet
         Dim oDR As DataRow
 
-        If System.IO.File.Exists("C:\TORVEDOR Storage\TORVEDOR_acad.xml") = False Then
+        If System.IO.File.Exists(System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\TORVEDOR_acad.xml") = False Then
             Me.SaveDefaultsXML()
         End If
 
         With oDS
-            .ReadXml("C:\TORVEDOR Storage\TORVEDOR_acad.xml")
+            .ReadXml(System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\TORVEDOR_acad.xml")
         End With
 
         Me.Parent.Settings.Defaults.ClearAll()
@@ -852,14 +852,14 @@ Public Class TORVEDOR_FileOps
             oDR = Nothing
         Next
 
-        If System.IO.Directory.Exists("C:\TORVEDOR Storage") = False Then System.IO.Directory.CreateDirectory("C:\TORVEDOR Storage")
+        If System.IO.Directory.Exists(System.IO.Path.GetFullPath("C:\TORVEDOR Storage")) = False Then System.IO.Directory.CreateDirectory(System.IO.Path.GetFullPath("C:\TORVEDOR Storage"))
 
-        If System.IO.File.Exists("C:\TORVEDOR Storage\TORVEDOR_acad.xml") = True Then
-            System.IO.File.Delete("C:\TORVEDOR Storage\TORVEDOR_acad.OLD")
-            System.IO.File.Move("C:\TORVEDOR Storage\TORVEDOR_acad.xml", "C:\TORVEDOR Storage\TORVEDOR_acad.OLD")
+        If System.IO.File.Exists(System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\TORVEDOR_acad.xml") = True Then
+            System.IO.File.Delete(System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\TORVEDOR_acad.OLD")
+            System.IO.File.Move(System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\TORVEDOR_acad.xml", System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\TORVEDOR_acad.OLD")
         End If
 
-        oDS.WriteXml("C:\TORVEDOR Storage\TORVEDOR_acad.xml", System.Data.XmlWriteMode.WriteSchema)
+        oDS.WriteXml(System.IO.Path.GetFullPath("C:\TORVEDOR Storage") & "\TORVEDOR_acad.xml", System.Data.XmlWriteMode.WriteSchema)
 
         If Not IsNothing(oDS) Then oDS.Dispose()
         System.GC.Collect()

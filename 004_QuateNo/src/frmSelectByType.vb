@@ -417,7 +417,7 @@ Friend Class frmSelectByType
 
                 ' Every sheet row is scanned once for each selected root file, and only the sheets
                 ' of that root file are added.
-                For Each oSheetRow As TORVEDOR_TablesSheetsRow In ParentClass.Tables.Sheets()
+                For Each oSheetRow As TORVEDOR_TablesSheetsRow In ParentClass.Tables.Sheets
                     If oSheetRow.Root_File_ID = oRootFileRow.Root_File_ID Then
                         oNode = tvwSheets.AppendNode(New Object() {oSheetRow, oSheetRow.Sheet_Number, oSheetRow.Sheet_Description}, -1)
                         oNode.ImageIndex = 1
