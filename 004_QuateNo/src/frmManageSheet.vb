@@ -75,7 +75,7 @@ Friend Class frmManageSheet
     Dim thisToolTip As New ToolTip()
     txtDesignName.Text = ParentClass.Tables.Design.Design_Name
 
-    txtRootFile.Text = ParentClass.Tables.RootFiles(ParentClass.Tables.Sheets(Me.SheetKey).Root_File_ID).Root_File_Path
+    txtRootFile.Text = ParentClass.Tables.RootFiles.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).Root_File_ID).Root_File_Path
     Dim LayoutRow As New TORVEDOR_PassedObjectsLayoutModelTabsRow
     ' This text must match the fallback strings below exactly, because FindStringExact looks the
     ' placeholder up by this text. Its empty Handle is what gets saved as Tab_ID when the
@@ -94,15 +94,15 @@ Friend Class frmManageSheet
 
     ' Tab_ID holds the tab's Handle (see SaveFrmManageSheet), and the list is looked up by it. An
     ' empty Name falls back to the placeholder.
-    Dim sTxt As String = ParentClass.PassedObjects.LayoutModelTabList(ParentClass.Tables.Sheets(Me.SheetKey).Tab_ID).Name
+    Dim sTxt As String = ParentClass.PassedObjects.LayoutModelTabList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).Tab_ID).Name
     If sTxt = "" Then sTxt = " None Selected -or- Missing"
     cboLayoutModelTab.SelectedIndex = cboLayoutModelTab.FindStringExact(sTxt)
 
-    txtSheetNumber.Text = ParentClass.Tables.Sheets(Me.SheetKey).Sheet_Number
-    txtSheetDescription.Text = ParentClass.Tables.Sheets(Me.SheetKey).Sheet_Description
+    txtSheetNumber.Text = ParentClass.Tables.Sheets.Item(Me.SheetKey).Sheet_Number
+    txtSheetDescription.Text = ParentClass.Tables.Sheets.Item(Me.SheetKey).Sheet_Description
 
     ' A value other than these four leaves every area option unchecked.
-    Select Case ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Sheet_Area
+    Select Case ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Sheet_Area
       Case "LayoutLimits"
         rdoLayoutLimits.Checked = True
       Case "Extents"
@@ -113,10 +113,10 @@ Friend Class frmManageSheet
         rdoWindow.Checked = True
     End Select
 
-    txtBottomLeftX.Text = ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Corner_Bottom_LeftX
-    txtBottomLeftY.Text = ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Corner_Bottom_LeftY
-    txtTopRightX.Text = ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Corner_Top_RightX
-    txtTopRightY.Text = ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Corner_Top_RightY
+    txtBottomLeftX.Text = ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Corner_Bottom_LeftX
+    txtBottomLeftY.Text = ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Corner_Bottom_LeftY
+    txtTopRightX.Text = ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Corner_Top_RightX
+    txtTopRightY.Text = ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Corner_Top_RightY
 
     ' One placeholder object is shared by all eight combos. Setting the local to Nothing
     ' afterwards does not remove it from them.
@@ -156,7 +156,7 @@ Friend Class frmManageSheet
       ' The root file's plot style type decides which tables are offered. "CTB" lists only .ctb
       ' files and "STB" only .stb files, matched without regard to case. Any other type lists
       ' none, leaving only the placeholder.
-      Select Case ParentClass.Tables.RootFiles(ParentClass.Tables.Sheets(Me.SheetKey).Root_File_ID).Plot_Style_Type
+      Select Case ParentClass.Tables.RootFiles.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).Root_File_ID).Plot_Style_Type
         Case "CTB"
           If ParentClass.PassedObjects.PlotStyleList(iCtr).FileName.ToUpper.EndsWith(".CTB") Then
             cboPrintablePlotStyleTable.Items.Add(ParentClass.PassedObjects.PlotStyleList(iCtr))
@@ -178,67 +178,67 @@ Friend Class frmManageSheet
     ' or not offered in the combo, the placeholder is selected. The tooltip then shows the stored
     ' value so the user can see what was missing. The same pattern repeats for the other seven
     ' combos.
-    sTxt = ParentClass.PassedObjects.PlotDeviceList(ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotDevice).FileName
+    sTxt = ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotDevice).FileName
     If (sTxt = "") Or (cboPrintablePlotter.FindStringExact(sTxt) = -1) Then
-      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboPrintablePlotter, ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotDevice)
+      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboPrintablePlotter, ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotDevice)
     End If
     cboPrintablePlotter.SelectedIndex = cboPrintablePlotter.FindStringExact(sTxt)
 
     ' A stored style table of the other CTB/STB type is filtered out of the combo above, so it
     ' lands on the placeholder here.
-    sTxt = ParentClass.PassedObjects.PlotStyleList(ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotStyleTable).FileName
+    sTxt = ParentClass.PassedObjects.PlotStyleList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotStyleTable).FileName
     If sTxt = "" Or cboPrintablePlotStyleTable.FindStringExact(sTxt) = -1 Then
-      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboPrintablePlotStyleTable, ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotStyleTable)
+      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboPrintablePlotStyleTable, ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotStyleTable)
     End If
     cboPrintablePlotStyleTable.SelectedIndex = cboPrintablePlotStyleTable.FindStringExact(sTxt)
 
 
-    sTxt = ParentClass.PassedObjects.PlotDeviceList(ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotDevice).FileName
+    sTxt = ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotDevice).FileName
     If sTxt = "" Or cboViewablePlotter.FindStringExact(sTxt) = -1 Then
-      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboViewablePlotter, ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotDevice)
+      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboViewablePlotter, ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotDevice)
     End If
     cboViewablePlotter.SelectedIndex = cboViewablePlotter.FindStringExact(sTxt)
 
-    sTxt = ParentClass.PassedObjects.PlotStyleList(ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotStyleTable).FileName
+    sTxt = ParentClass.PassedObjects.PlotStyleList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotStyleTable).FileName
     If sTxt = "" Or cboViewablePlotStyleTable.FindStringExact(sTxt) = -1 Then
-      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboViewablePlotStyleTable, ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotStyleTable)
+      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboViewablePlotStyleTable, ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotStyleTable)
     End If
     cboViewablePlotStyleTable.SelectedIndex = cboViewablePlotStyleTable.FindStringExact(sTxt)
 
 
-    sTxt = ParentClass.PassedObjects.PlotDeviceList(ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_PlotDevice).FileName
+    sTxt = ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_PlotDevice).FileName
     If sTxt = "" Or cboPrintablePlotterColor.FindStringExact(sTxt) = -1 Then
-      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboPrintablePlotterColor, ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_PlotDevice)
+      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboPrintablePlotterColor, ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_PlotDevice)
     End If
     cboPrintablePlotterColor.SelectedIndex = cboPrintablePlotterColor.FindStringExact(sTxt)
 
-    sTxt = ParentClass.PassedObjects.PlotStyleList(ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_PlotStyleTable).FileName
+    sTxt = ParentClass.PassedObjects.PlotStyleList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_PlotStyleTable).FileName
     If sTxt = "" Or cboPrintablePlotStyleTableColor.FindStringExact(sTxt) = -1 Then
-      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboPrintablePlotStyleTableColor, ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_PlotStyleTable)
+      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboPrintablePlotStyleTableColor, ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_PlotStyleTable)
     End If
     cboPrintablePlotStyleTableColor.SelectedIndex = cboPrintablePlotStyleTableColor.FindStringExact(sTxt)
 
-    sTxt = ParentClass.PassedObjects.PlotDeviceList(ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_PlotDevice).FileName
+    sTxt = ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_PlotDevice).FileName
     If sTxt = "" Or cboViewablePlotterColor.FindStringExact(sTxt) = -1 Then
-      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboViewablePlotterColor, ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_PlotDevice)
+      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboViewablePlotterColor, ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_PlotDevice)
     End If
     cboViewablePlotterColor.SelectedIndex = cboViewablePlotterColor.FindStringExact(sTxt)
 
-    sTxt = ParentClass.PassedObjects.PlotStyleList(ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_PlotStyleTable).FileName
+    sTxt = ParentClass.PassedObjects.PlotStyleList.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_PlotStyleTable).FileName
     If sTxt = "" Or cboViewablePlotStyleTableColor.FindStringExact(sTxt) = -1 Then
-      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboViewablePlotStyleTableColor, ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_PlotStyleTable)
+      sTxt = " None Selected -or- Missing" : thisToolTip.SetToolTip(cboViewablePlotStyleTableColor, ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_PlotStyleTable)
     End If
     cboViewablePlotStyleTableColor.SelectedIndex = cboViewablePlotStyleTableColor.FindStringExact(sTxt)
 
-    chkPrintableUsePageSetup.Checked = ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_UsePageSetup
-    chkPrintableDefault.Checked = ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_MakeDefault
-    chkViewableUsePageSetup.Checked = ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_UsePageSetup
-    chkViewableDefault.Checked = ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_MakeDefault
+    chkPrintableUsePageSetup.Checked = ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_UsePageSetup
+    chkPrintableDefault.Checked = ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_MakeDefault
+    chkViewableUsePageSetup.Checked = ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_UsePageSetup
+    chkViewableDefault.Checked = ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_MakeDefault
 
-    chkPrintableUsePageSetupColor.Checked = ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_UsePageSetup
-    chkPrintableDefaultColor.Checked = ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_MakeDefault
-    chkViewableUsePageSetupColor.Checked = ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_UsePageSetup
-    chkViewableDefaultColor.Checked = ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_MakeDefault
+    chkPrintableUsePageSetupColor.Checked = ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_UsePageSetup
+    chkPrintableDefaultColor.Checked = ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_MakeDefault
+    chkViewableUsePageSetupColor.Checked = ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_UsePageSetup
+    chkViewableDefaultColor.Checked = ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_MakeDefault
 
   End Sub
 
@@ -248,44 +248,44 @@ Friend Class frmManageSheet
   ''' </summary>
   Private Sub SaveFrmManageSheet()
 
-    ParentClass.Tables.Sheets(Me.SheetKey).Tab_ID = DirectCast(cboLayoutModelTab.SelectedItem, TORVEDOR_PassedObjectsLayoutModelTabsRow).Handle
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).Tab_ID = DirectCast(cboLayoutModelTab.SelectedItem, TORVEDOR_PassedObjectsLayoutModelTabsRow).Handle
 
-    ParentClass.Tables.Sheets(Me.SheetKey).Sheet_Number = Me.txtSheetNumber.Text
-    ParentClass.Tables.Sheets(Me.SheetKey).Sheet_Description = Me.txtSheetDescription.Text
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).Sheet_Number = Me.txtSheetNumber.Text
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).Sheet_Description = Me.txtSheetDescription.Text
 
     ' The four options share one group box, so at most one is checked. If none is checked,
     ' Sheet_Area keeps its previous value.
-    If rdoLayoutLimits.Checked = True Then ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Sheet_Area = "LayoutLimits"
-    If rdoExtents.Checked = True Then ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Sheet_Area = "Extents"
-    If rdoPageSetup.Checked = True Then ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Sheet_Area = "UsePageSetup"
-    If rdoWindow.Checked = True Then ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Sheet_Area = "Window"
+    If rdoLayoutLimits.Checked = True Then ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Sheet_Area = "LayoutLimits"
+    If rdoExtents.Checked = True Then ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Sheet_Area = "Extents"
+    If rdoPageSetup.Checked = True Then ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Sheet_Area = "UsePageSetup"
+    If rdoWindow.Checked = True Then ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Sheet_Area = "Window"
 
     ' Corners are stored as the text shown. ValidateNumber only runs when a box loses focus, and
     ' btnWindow_Click sets these boxes directly.
-    ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Corner_Bottom_LeftX = Me.txtBottomLeftX.Text
-    ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Corner_Bottom_LeftY = Me.txtBottomLeftY.Text
-    ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Corner_Top_RightX = Me.txtTopRightX.Text
-    ParentClass.Tables.Sheets(Me.SheetKey).SheetArea.Corner_Top_RightY = Me.txtTopRightY.Text
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Corner_Bottom_LeftX = Me.txtBottomLeftX.Text
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Corner_Bottom_LeftY = Me.txtBottomLeftY.Text
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Corner_Top_RightX = Me.txtTopRightX.Text
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).SheetArea.Corner_Top_RightY = Me.txtTopRightY.Text
     
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotDevice = DirectCast(cboPrintablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotStyleTable = DirectCast(cboPrintablePlotStyleTable.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_UsePageSetup = chkPrintableUsePageSetup.Checked
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Monochrome_MakeDefault = chkPrintableDefault.Checked
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotDevice = DirectCast(cboPrintablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_PlotStyleTable = DirectCast(cboPrintablePlotStyleTable.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_UsePageSetup = chkPrintableUsePageSetup.Checked
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Monochrome_MakeDefault = chkPrintableDefault.Checked
 
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotDevice = DirectCast(Me.cboViewablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotStyleTable = DirectCast(cboViewablePlotStyleTable.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_UsePageSetup = chkViewableUsePageSetup.Checked
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Monochrome_MakeDefault = chkViewableDefault.Checked
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotDevice = DirectCast(Me.cboViewablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_PlotStyleTable = DirectCast(cboViewablePlotStyleTable.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_UsePageSetup = chkViewableUsePageSetup.Checked
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Monochrome_MakeDefault = chkViewableDefault.Checked
 
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_PlotDevice = DirectCast(cboPrintablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_PlotStyleTable = DirectCast(cboPrintablePlotStyleTableColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_UsePageSetup = chkPrintableUsePageSetupColor.Checked
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Printable_Color_MakeDefault = Me.chkPrintableDefaultColor.Checked
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_PlotDevice = DirectCast(cboPrintablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_PlotStyleTable = DirectCast(cboPrintablePlotStyleTableColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_UsePageSetup = chkPrintableUsePageSetupColor.Checked
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Printable_Color_MakeDefault = Me.chkPrintableDefaultColor.Checked
 
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_PlotDevice = DirectCast(cboViewablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_PlotStyleTable = DirectCast(cboViewablePlotStyleTableColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_UsePageSetup = chkViewableUsePageSetupColor.Checked
-    ParentClass.Tables.Sheets(Me.SheetKey).PlotDetails.Viewable_Color_MakeDefault = chkViewableDefaultColor.Checked
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_PlotDevice = DirectCast(cboViewablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_PlotStyleTable = DirectCast(cboViewablePlotStyleTableColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_UsePageSetup = chkViewableUsePageSetupColor.Checked
+    ParentClass.Tables.Sheets.Item(Me.SheetKey).PlotDetails.Viewable_Color_MakeDefault = chkViewableDefaultColor.Checked
 
   End Sub
 
