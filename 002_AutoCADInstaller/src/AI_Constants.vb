@@ -31,6 +31,15 @@ Friend Class AI_Constants
     Friend Const UI_Embedded_File_Xceed_Compression_xml As String = "Xceed.Compression.xml"
     Friend Const UI_Embedded_File_Xceed_FileSystem_xml As String = "Xceed.FileSystem.xml"
     Friend Const UI_Embedded_File_Xceed_Zip_xml As String = "Xceed.Zip.xml"
+    ''' <summary>
+    ''' Shipped in the place of the three Xceed files: the zip library, and the files that the core
+    ''' library needs at run time which the runtime here does not hold.
+    ''' </summary>
+    Friend Const UI_Embedded_File_SharpZipLib_dll As String = "ICSharpCode.SharpZipLib.dll"
+    Friend Const UI_Embedded_File_System_Resources_Extensions_dll As String = "System.Resources.Extensions.dll"
+    Friend Const UI_Embedded_File_System_Memory_dll As String = "System.Memory.dll"
+    Friend Const UI_Embedded_File_System_Runtime_CompilerServices_Unsafe_dll As String = "System.Runtime.CompilerServices.Unsafe.dll"
+    Friend Const UI_Embedded_File_Microsoft_VisualBasic_Compatibility_dll As String = "Microsoft.VisualBasic.Compatibility.dll"
 
     '==================================================================================================================================================================================================================================================================
     ' non-file embedded files (such as images)

@@ -26,8 +26,8 @@ Partial Class frmEULA
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmEULA))
-        Me.btnNext = New AutoCAD_Installer.LANLARELButton()
-        Me.btnCancel = New AutoCAD_Installer.LANLARELButton()
+        Me.btnNext = New PelnoRa.LANLARELButton()
+        Me.btnCancel = New PelnoRa.LANLARELButton()
         Me.chkAgree = New System.Windows.Forms.CheckBox()
         Me.rtbEula = New System.Windows.Forms.RichTextBox()
         Me.lblEula = New System.Windows.Forms.Label()
@@ -37,7 +37,7 @@ Partial Class frmEULA
         '
         Me.btnNext.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnNext.BackColor = System.Drawing.SystemColors.Control
-        Me.btnNext.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Blue
+        Me.btnNext.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Blue
         Me.btnNext.Enabled = False
         Me.btnNext.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btnNext.Location = New System.Drawing.Point(376, 448)
@@ -50,7 +50,7 @@ Partial Class frmEULA
         '
         Me.btnCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.btnCancel.BackColor = System.Drawing.SystemColors.Control
-        Me.btnCancel.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Grey
+        Me.btnCancel.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Grey
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btnCancel.Location = New System.Drawing.Point(200, 448)

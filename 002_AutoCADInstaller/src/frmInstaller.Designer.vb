@@ -17,9 +17,9 @@ Partial Class frmInstaller
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents lblAutoCAD As System.Windows.Forms.Label
-    Friend WithEvents btnUninstall As AutoCAD_Installer.LANLARELButton
-    Friend WithEvents btnAutoCAD As AutoCAD_Installer.LANLARELButton
-    Friend WithEvents btnInstall As AutoCAD_Installer.LANLARELButton
+    Friend WithEvents btnUninstall As PelnoRa.LANLARELButton
+    Friend WithEvents btnAutoCAD As PelnoRa.LANLARELButton
+    Friend WithEvents btnInstall As PelnoRa.LANLARELButton
     Friend WithEvents picLogo As System.Windows.Forms.PictureBox
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents mnuFile As System.Windows.Forms.MenuItem
@@ -34,9 +34,9 @@ Partial Class frmInstaller
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmInstaller))
         Me.lblAutoCAD = New System.Windows.Forms.Label()
-        Me.btnUninstall = New AutoCAD_Installer.LANLARELButton()
-        Me.btnAutoCAD = New AutoCAD_Installer.LANLARELButton()
-        Me.btnInstall = New AutoCAD_Installer.LANLARELButton()
+        Me.btnUninstall = New PelnoRa.LANLARELButton()
+        Me.btnAutoCAD = New PelnoRa.LANLARELButton()
+        Me.btnInstall = New PelnoRa.LANLARELButton()
         Me.picLogo = New System.Windows.Forms.PictureBox()
         Me.MainMenu1 = New System.Windows.Forms.MainMenu()
         Me.mnuFile = New System.Windows.Forms.MenuItem()
@@ -62,7 +62,7 @@ Partial Class frmInstaller
         '
         Me.btnUninstall.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.btnUninstall.BackColor = System.Drawing.SystemColors.Control
-        Me.btnUninstall.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Grey
+        Me.btnUninstall.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Grey
         Me.btnUninstall.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btnUninstall.Location = New System.Drawing.Point(48, 248)
         Me.btnUninstall.Name = "btnUninstall"
@@ -74,7 +74,7 @@ Partial Class frmInstaller
         '
         Me.btnAutoCAD.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnAutoCAD.BackColor = System.Drawing.SystemColors.Control
-        Me.btnAutoCAD.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Grey
+        Me.btnAutoCAD.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Grey
         Me.btnAutoCAD.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btnAutoCAD.Location = New System.Drawing.Point(408, 200)
         Me.btnAutoCAD.Name = "btnAutoCAD"
@@ -86,7 +86,7 @@ Partial Class frmInstaller
         '
         Me.btnInstall.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnInstall.BackColor = System.Drawing.SystemColors.Control
-        Me.btnInstall.ColorMode = AutoCAD_Installer.LANLARELButton.ColorModeEnum.Blue
+        Me.btnInstall.ColorMode = PelnoRa.LANLARELButton.ColorModeEnum.Blue
         Me.btnInstall.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
         Me.btnInstall.Location = New System.Drawing.Point(288, 248)
         Me.btnInstall.Name = "btnInstall"

@@ -9,7 +9,7 @@ Public Class frmInstaller
     ''' Fixed location shared by every AutoCAD folder this installer targets; uninstalling from any
     ''' one of them unregisters and deletes these shared copies.
     ''' </summary>
-    Private Const sDFMinstall As String = "C:\TORVEDOR Storage\TORVEDOR Install"
+    Private ReadOnly sDFMinstall As String = System.IO.Path.GetFullPath("C:\TORVEDOR Storage\TORVEDOR Install")
 
     Private aFiles_AutoCAD_Install As New ArrayList
     Private aFiles_AutoCAD_UnInstall As New ArrayList
@@ -169,9 +169,11 @@ Public Class frmInstaller
         aFiles_AutoCAD_Install.Add("DevExpress.Utils3.dll")
         aFiles_AutoCAD_Install.Add("DevExpress.XtraEditors3.dll")
         aFiles_AutoCAD_Install.Add("DevExpress.XtraTreeList3.dll")
-        aFiles_AutoCAD_Install.Add("Xceed.Compression.dll")
-        aFiles_AutoCAD_Install.Add("Xceed.FileSystem.dll")
-        aFiles_AutoCAD_Install.Add("Xceed.Zip.dll")
+        aFiles_AutoCAD_Install.Add(AI_Constants.UI_Embedded_File_SharpZipLib_dll)
+        aFiles_AutoCAD_Install.Add(AI_Constants.UI_Embedded_File_System_Resources_Extensions_dll)
+        aFiles_AutoCAD_Install.Add(AI_Constants.UI_Embedded_File_System_Memory_dll)
+        aFiles_AutoCAD_Install.Add(AI_Constants.UI_Embedded_File_System_Runtime_CompilerServices_Unsafe_dll)
+        aFiles_AutoCAD_Install.Add(AI_Constants.UI_Embedded_File_Microsoft_VisualBasic_Compatibility_dll)
         
 
         aFiles_AutoCAD_UnInstall.Clear()
@@ -179,6 +181,9 @@ Public Class frmInstaller
         aFiles_AutoCAD_UnInstall.Add("DevExpress.Utils.dll")
         aFiles_AutoCAD_UnInstall.Add("DevExpress.XtraEditors.dll")
         aFiles_AutoCAD_UnInstall.Add("DevExpress.XtraTreeList.dll")
+        aFiles_AutoCAD_UnInstall.Add("Xceed.Compression.dll")
+        aFiles_AutoCAD_UnInstall.Add("Xceed.FileSystem.dll")
+        aFiles_AutoCAD_UnInstall.Add("Xceed.Zip.dll")
         aFiles_AutoCAD_UnInstall.Add("Xceed.Compression.xml")
         aFiles_AutoCAD_UnInstall.Add("Xceed.FileSystem.xml")
         aFiles_AutoCAD_UnInstall.Add("Xceed.Zip.xml")
@@ -197,6 +202,7 @@ Public Class frmInstaller
         aFiles_Hash_acad_lsp.Add("121 8 123 7 148 139 215 3 228 63 9 36 233 64 183 177 0 222 155 99")
         aFiles_Hash_acad_lsp.Add("227 243 22 251 207 31 144 55 171 208 57 140 120 94 164 239 90 249 83 42")
         aFiles_Hash_acad_lsp.Add("89 83 176 46 202 69 217 24 242 225 155 29 203 79 154 48 224 229 198 64")
+        aFiles_Hash_acad_lsp.Add("231 3 149 192 178 213 153 241 3 80 144 244 121 50 92 112 27 97 205 70")
 
         aFiles_TORVEDOR_Install_Install.Clear()
         ' Every entry in aFiles_TORVEDOR_Install_RegAsm must also be listed here so the file exists
