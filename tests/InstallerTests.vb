@@ -12,8 +12,6 @@ Public Class InstallerTests
     ''' accepts the EULA, runs oAction on the main window, then closes it. Returns the CAD folder.
     ''' </summary>
     Private Shared Function RunInstaller(ByVal oAction As Action(Of frmInstaller)) As String
-        Dim sRegAsm As String = Path.Combine(Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory(), "RegAsm.exe")
-        If Not File.Exists(sRegAsm) Then File.Copy(Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(InstallerTests).Assembly.Location), "../../../../stubs/RegAsm/bin/Debug/net48/RegAsm.exe")), sRegAsm)
         Dim sCad As String = Path.Combine(UseFreshFolder(), "AutoCAD 2007")
         Directory.CreateDirectory(Path.Combine(sCad, "Support"))
         File.WriteAllText(Path.Combine(sCad, "acad.exe"), "")
