@@ -31,7 +31,7 @@ Public MustInherit Class TORVEDOR_Core
     ''' <summary>
     ''' The document server's client, joined to these settings and the key; made on first use.
     ''' </summary>
-    Protected ReadOnly Property Remote() As TORVEDOR_Remote
+    Public ReadOnly Property Remote() As TORVEDOR_Remote
         Get
             If oRemote Is Nothing Then oRemote = New TORVEDOR_Remote(ParentSettingsCore, sTORVEDORCoreDllHash)
             Return oRemote

@@ -10,10 +10,13 @@
 '   mono acad.exe SelectDesigns | SelectSheets | SelectFileSheet | SelectProjects | ManageDefaults
 '   mono acad.exe ManageDesign <design ID> | ManageSheet <design ID> <sheet number> | ManagexRefs
 '   mono acad.exe CheckIn <design ID> | CheckOut | Format <date> <number>
+'   mono acad.exe Settings <server URL> <user> <password> [BINARY|SOAP] | ExceptionLog <file.xml>
 '
 ' NewDesign records a new design as the macro does; its project, portal and folder come from the
 ' data file's Project of that ID, and each sheet takes the layout tab of the same position. Format
-' calls DFMcore's TORVEDOR_Functions_VB5, the macro's string and format helpers.
+' calls DFMcore's TORVEDOR_Functions_VB5, the macro's string and format helpers. Settings saves the
+' document server's address and login in TORVEDOR.xml; ExceptionLog shows an exception log (a
+' DataSet saved as XML, e.g. exceptionlog.xml beside acad.exe) in DFMcore's dlgViewDataset.
 
 Module acad
 
@@ -146,6 +149,22 @@ Module acad
                 Case "CheckOut"
                     Dim oCheckOut As Object = oTORVEDOR.CheckOut()
                     oResult = "FormCancelled=" & oCheckOut.FormCancelled & " NewDesignID=" & oCheckOut.NewDesignID & " CachedFile=" & oCheckOut.CachedFile
+                Case "Settings"
+                    oTORVEDOR.Settings.Core.DORVODOR_URL = args(1)
+                    oTORVEDOR.Settings.Core.UserName = args(2)
+                    oTORVEDOR.Settings.Core.UserPassword = args(3)
+                    If args.Length > 4 Then oTORVEDOR.Settings.Core.TransportFormat = args(4)
+                    oTORVEDOR.FileOps.SaveSettingsXML()
+                    oResult = oTORVEDOR.Settings.Core.DORVODOR_URL
+                Case "ExceptionLog"
+                    Dim oLog As New System.Data.DataSet
+                    oLog.ReadXml(args(1))
+                    Dim dlgLog As Object = CreateObject("DFMcore.dlgViewDataset")
+                    dlgLog.Text = "LANLAREL Exception Log"
+                    dlgLog.SourceDataset = oLog
+                    dlgLog.SourceDatasetType = 1
+                    dlgLog.RemoteObject = oTORVEDOR.Remote
+                    oResult = dlgLog.ShowDialog()
                 Case "Format"
                     Dim oVB5 As Object = CreateObject("DFMcore.TORVEDOR_Functions_VB5")
                     oResult = oVB5.FormatDateTime(CDate(args(1)), DateFormat.LongDate) & " | " & oVB5.FormatNumber(CDbl(args(2)), 2)
