@@ -1,12 +1,10 @@
 ''' <summary>
-''' The sheet area of a design, a sheet or the defaults: its name and the two corners.
+''' The sheet area of a design, a sheet or the defaults: its name, and the two corners of the window
+''' it takes.
 ''' </summary>
 Public Class TORVEDOR_Common_SheetArea
+    Inherits TORVEDOR_PassedObjectsWindow
     Private sSheetArea As String = ""
-    Private dCornerTopRightX As Decimal = 0
-    Private dCornerTopRightY As Decimal = 0
-    Private dCornerBottomLeftX As Decimal = 0
-    Private dCornerBottomLeftY As Decimal = 0
 
     Public Property Sheet_Area() As String
         Get
@@ -14,38 +12,6 @@ Public Class TORVEDOR_Common_SheetArea
         End Get
         Set(ByVal Value As String)
             sSheetArea = Value
-        End Set
-    End Property
-    Public Property Corner_Top_RightX() As Decimal
-        Get
-            Return dCornerTopRightX
-        End Get
-        Set(ByVal Value As Decimal)
-            dCornerTopRightX = Value
-        End Set
-    End Property
-    Public Property Corner_Top_RightY() As Decimal
-        Get
-            Return dCornerTopRightY
-        End Get
-        Set(ByVal Value As Decimal)
-            dCornerTopRightY = Value
-        End Set
-    End Property
-    Public Property Corner_Bottom_LeftX() As Decimal
-        Get
-            Return dCornerBottomLeftX
-        End Get
-        Set(ByVal Value As Decimal)
-            dCornerBottomLeftX = Value
-        End Set
-    End Property
-    Public Property Corner_Bottom_LeftY() As Decimal
-        Get
-            Return dCornerBottomLeftY
-        End Get
-        Set(ByVal Value As Decimal)
-            dCornerBottomLeftY = Value
         End Set
     End Property
 End Class
