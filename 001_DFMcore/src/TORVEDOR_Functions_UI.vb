@@ -36,58 +36,31 @@ Public Class TORVEDOR_Functions_UI
     Private Shared ReadOnly aStatusColor As Color() = {Color.SteelBlue, Color.Green, Color.Blue, Color.Gray, Color.Red, Color.DarkOrange, Color.DarkRed, Color.DarkGreen}
 
     Private Shared oTreeImages As ImageList = Nothing
-    Private Shared oPortalImages As ImageList = Nothing
-    Private Shared oProductImages As ImageList = Nothing
+    Private Shared oStatusImages As ImageList = Nothing
     Private Shared ReadOnly oComboToolTip As New ToolTip
     ''' <summary>The row a drag selection started from, set on mouse down and read on mouse move.</summary>
     Private Shared oDragAnchor As TreeListNode = Nothing
 
+    ''' <summary>
+    ''' The images of tree nodes (by the IMAGE_ places above) and of status markers (one a status):
+    ''' blank placeholders of 16 x 16.
+    ''' </summary>
+    Private Shared Function BlankImages(ByVal iCount As Integer) As ImageList
+        Dim oList As New ImageList With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(16, 16)}
+        For i As Integer = 1 To iCount
+            oList.Images.Add(New Bitmap(16, 16))
+        Next
+        Return oList
+    End Function
+
     Private Shared Function TreeImages() As ImageList
-        If oTreeImages Is Nothing Then
-            oTreeImages = New ImageList With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(16, 16)}
-            For iImage As Integer = IMAGE_FILE To IMAGE_THUMBNAIL
-                Dim oBitmap As New Bitmap(16, 16)
-                Using g As Graphics = Graphics.FromImage(oBitmap)
-                    Select Case iImage
-                        Case IMAGE_FOLDER, IMAGE_FOLDER_OPEN
-                            g.FillRectangle(Brushes.Goldenrod, 1, 3, 6, 3)
-                            g.FillRectangle(Brushes.Gold, 1, 5, 14, 9)
-                            If iImage = IMAGE_FOLDER_OPEN Then g.FillPolygon(Brushes.LightYellow, {New Point(4, 8), New Point(15, 8), New Point(13, 14), New Point(1, 14)})
-                            g.DrawRectangle(Pens.DarkGoldenrod, 1, 5, 14, 9)
-                        Case IMAGE_THUMBNAIL
-                            g.FillRectangle(Brushes.LightSkyBlue, 1, 2, 14, 7)
-                            g.FillRectangle(Brushes.ForestGreen, 1, 9, 14, 5)
-                            g.DrawRectangle(Pens.DimGray, 1, 2, 14, 12)
-                        Case Else
-                            ' A page; files, sheets, xRefs and other documents differ by its colour.
-                            Dim oFill As Brush = Brushes.White
-                            If iImage = IMAGE_SHEET Then oFill = Brushes.LightSteelBlue
-                            If iImage = IMAGE_XREF Then oFill = Brushes.PaleGreen
-                            If iImage = IMAGE_OTHER Then oFill = Brushes.LightGray
-                            g.FillRectangle(oFill, 3, 1, 10, 14)
-                            g.DrawRectangle(Pens.DimGray, 3, 1, 10, 14)
-                            For y As Integer = 4 To 12 Step 3
-                                g.DrawLine(Pens.Gray, 5, y, 11, y)
-                            Next
-                    End Select
-                End Using
-                oTreeImages.Images.Add(oBitmap)
-            Next
-        End If
+        If oTreeImages Is Nothing Then oTreeImages = BlankImages(IMAGE_THUMBNAIL + 1)
         Return oTreeImages
     End Function
 
-    ''' <summary>One marker per status, in its colour: round for portals, square for projects.</summary>
-    Private Shared Function StatusImages(ByVal bRound As Boolean) As ImageList
-        Dim oList As New ImageList With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(16, 16)}
-        For Each oColor As Color In aStatusColor
-            Dim oBitmap As New Bitmap(16, 16)
-            Using g As Graphics = Graphics.FromImage(oBitmap), oBrush As New SolidBrush(oColor)
-                If bRound Then g.FillEllipse(oBrush, 3, 3, 10, 10) Else g.FillRectangle(oBrush, 3, 3, 10, 10)
-            End Using
-            oList.Images.Add(oBitmap)
-        Next
-        Return oList
+    Private Shared Function StatusImages() As ImageList
+        If oStatusImages Is Nothing Then oStatusImages = BlankImages(aStatus.Length)
+        Return oStatusImages
     End Function
 
     ''' <summary>The text colour of a status; Color.Empty (keep the usual colour) for Active and unknown ones.</summary>
@@ -293,13 +266,11 @@ Public Class TORVEDOR_Functions_UI
 #Region " Image combo boxes "
 
     Public Sub InitializeImageComboBoxEdit_Portals(ByVal cboCombo As ImageComboBoxEdit)
-        If oPortalImages Is Nothing Then oPortalImages = StatusImages(True)
-        cboCombo.Properties.SmallImages = oPortalImages
+        cboCombo.Properties.SmallImages = StatusImages()
     End Sub
 
     Public Sub InitializeImageComboBoxEdit_Products(ByVal cboCombo As ImageComboBoxEdit)
-        If oProductImages Is Nothing Then oProductImages = StatusImages(False)
-        cboCombo.Properties.SmallImages = oProductImages
+        cboCombo.Properties.SmallImages = StatusImages()
     End Sub
 
     ''' <summary>The entry's image is the marker of its portal's or project's status.</summary>
@@ -313,9 +284,8 @@ Public Class TORVEDOR_Functions_UI
         Dim bSelected As Boolean = (e.State And DrawItemState.Selected) = DrawItemState.Selected
         e.Graphics.FillRectangle(If(bSelected, SystemBrushes.Highlight, SystemBrushes.Window), e.Bounds)
         If Not oItem Is Nothing Then
-            Dim oImages As ImageList = If(TypeOf oItem.Value Is PelnoRa.DORVODOR_LANLAREL_ProductInfo, oProductImages, oPortalImages)
-            If Not oImages Is Nothing AndAlso oItem.ImageIndex >= 0 AndAlso oItem.ImageIndex < oImages.Images.Count Then
-                oImages.Draw(e.Graphics, e.Bounds.X + 2, e.Bounds.Y + (e.Bounds.Height - 16) \ 2, oItem.ImageIndex)
+            If oItem.ImageIndex >= 0 AndAlso oItem.ImageIndex < StatusImages().Images.Count Then
+                StatusImages().Draw(e.Graphics, e.Bounds.X + 2, e.Bounds.Y + (e.Bounds.Height - 16) \ 2, oItem.ImageIndex)
             End If
             Dim oColor As Color = StatusForeColor(ComboItemStatus(oItem.Value))
             If bSelected Then
