@@ -219,6 +219,9 @@
     ''' through the setters, which re-apply trimming and clamping.
     ''' </summary>
     Friend Sub SetObject(ByVal oCoreSettings As TORVEDOR_CoreSettings)
+        If oCoreSettings Is Me Then Exit Sub
+        Me.DORVODOR_Servers = New PelnoRa.DORVODOR_Servers
+        oProxySettings = New PelnoRa.DORVODOR_ProxySettings
         ClearAll()
         Me.DORVODOR_Servers = oCoreSettings.DORVODOR_Servers
         Me.DesignSpacePath = oCoreSettings.DesignSpacePath
