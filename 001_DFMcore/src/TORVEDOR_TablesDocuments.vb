@@ -125,7 +125,8 @@ Public Class TORVEDOR_TablesDocuments
         End Get
     End Property
     Public Sub Remove(ByVal sDesignID As String)
-        dtDocuments.Rows.Remove(ItemAsDataRow(sDesignID))
+        Dim oDataRow As DataRow = ItemAsDataRow(sDesignID)
+        If oDataRow IsNot Nothing Then dtDocuments.Rows.Remove(oDataRow)
     End Sub
     ''' <summary>
     ''' The index is 1-based: 1 returns the first row and Count returns the last.
