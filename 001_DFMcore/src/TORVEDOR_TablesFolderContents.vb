@@ -141,7 +141,8 @@ Public Class TORVEDOR_TablesFolderContents
             oRows = Nothing
 
         Else
-            Me.dtFolderContents.Rows.Remove(Me.ItemAsDataRow(sItemID, sFolderID))
+            dr = Me.ItemAsDataRow(sItemID, sFolderID)
+            If Not dr Is Nothing Then Me.dtFolderContents.Rows.Remove(dr)
         End If
     End Sub
 
