@@ -110,7 +110,8 @@ Public Class TORVEDOR_TablesFolderTree
     ''' point to it.
     ''' </summary>
     Public Sub Remove(ByVal sChildFolderID As String)
-        Me.dtFolderTree.Rows.Remove(Me.ItemAsDataRow(sChildFolderID))
+        Dim oDataRow As DataRow = Me.ItemAsDataRow(sChildFolderID)
+        If Not oDataRow Is Nothing Then Me.dtFolderTree.Rows.Remove(oDataRow)
     End Sub
 
     ''' <summary>
