@@ -77,7 +77,8 @@ Public Class TORVEDOR_TablesSynchronizations
         End Get
     End Property
     Public Sub Remove(ByVal sObjectID As String)
-        dtSyncs.Rows.Remove(ItemAsDataRow(sObjectID))
+        Dim oRow As DataRow = ItemAsDataRow(sObjectID)
+        If Not (oRow Is Nothing) Then dtSyncs.Rows.Remove(oRow)
     End Sub
     ''' <summary>
     ''' The index is 1-based: Row(1) reads Rows(0).
