@@ -519,7 +519,7 @@ Friend Class frmRemoteSelectByType
             End If
         Else
             ' Folder mode. Root folders, which have an empty ParentFolderId, cannot be chosen.
-            If TypeOf tvwFolders.FocusedNode.GetValue("Folder_Object") Is PelnoRa.DORVODOR_LANLAREL_Folder Then
+            If Not IsNothing(tvwFolders.FocusedNode) AndAlso TypeOf tvwFolders.FocusedNode.GetValue("Folder_Object") Is PelnoRa.DORVODOR_LANLAREL_Folder Then
                 If CType(tvwFolders.FocusedNode.GetValue("Folder_Object"), PelnoRa.DORVODOR_LANLAREL_Folder).ParentFolderId = "" Then
                     'We have selected a Root Folder.  Can not do this. 
                     sDummy = Functions.ShowAlert("Invalid selection." & ControlChars.CrLf & "You must select a non-root folder.", "Invalid Selection", "OK", "", "", 1, 0)
@@ -754,6 +754,9 @@ Display_Product_Item:
                     cboProjects.SelectedIndex = 0
                 End If
             End If
+        Else
+            tvwFolders.ClearNodes()
+            tvwItems.ClearNodes()
         End If
         Me.Cursor = Cursors.Default
         oProductNames = Nothing
@@ -1232,7 +1235,7 @@ Display_Folder:
 
         Try
             ParentClass.DeleteFolder(oFolder)
-            tvwFolders.Nodes.Remove(oHitInfo.Node)
+            oHitInfo.Node.ParentNode.Nodes.Remove(oHitInfo.Node)
             UpdateCurrentFolderTree()
         Catch exp As Exception
             Functions.ShowMessage("Server Error", "Cannot Delete Folder", DFMex.FormatMessage(exp.Message), exp.ToString(), True, 0)
