@@ -145,6 +145,7 @@ Friend Class frmRemoteUpload
                             sDummy = Functions.ShowAlert("The file has already been uploaded to the server." & vbNewLine & "The file will be moved to the processing queue.", "Upload Complete", "OK", "", "", 1, 0)
                         End If
                         bUploadSuccess = RemoteDORVODORClient.FileUpload.FinalizeUpload(oFileInfo, oUser)
+                        If bUploadSuccess = False Then sError = "Error finializing upload on remote server."
                         bFormCalcelled = False
                         bHandlingFile = True
                         ' The file was finalized here, so bHandlingFile makes the check below skip
