@@ -753,6 +753,7 @@ Public Class frmInstaller
             Functions.ShowAlert("This application can not be executed from a network location." & vbCrLf & _
             "Please try again, once the application is on this computer.", "Invalid Source Path", "OK", "", "", 1, 0)
             Me.Close()
+            Exit Sub
         End Try
 
         '*** put EULA stuff into an object
