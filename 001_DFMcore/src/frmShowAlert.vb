@@ -103,18 +103,22 @@ Friend Class frmShowAlert
         Dim iFudge As Integer = 20
 
         '//Button 1 stuff
+        If btn1.Text = "" Then btn1.Text = "OK"
         g = btn1.CreateGraphics
         i = CInt(g.MeasureString(btn1.Text, btn1.Font).Width)
+        g.Dispose()
         btn1.Width = i + iFudge
 
         '//Button 2 stuff
         g = btn2.CreateGraphics
         i = CInt(g.MeasureString(btn2.Text, btn2.Font).Width)
+        g.Dispose()
         btn2.Width = i + iFudge
 
         '//Button 3 stuff
         g = btn3.CreateGraphics
         i = CInt(g.MeasureString(btn3.Text, btn3.Font).Width)
+        g.Dispose()
         btn3.Width = i + iFudge
     End Sub
 
@@ -204,6 +208,7 @@ Friend Class frmShowAlert
 
         '//Get the prompt height
         iTickHeight = g.MeasureString(txtPrompt.Text, txtPrompt.Font, txtPrompt.Width).Height + iBorderHeight
+        g.Dispose()
 
         '//If the prompt height + form overhead is less than desktop size
         If iTickHeight < Screen.PrimaryScreen.WorkingArea.Height * 0.8 Then
