@@ -115,6 +115,7 @@ Friend Class frmShowMessage
             Dim iTickWidth As Integer
 
             iTickWidth = g.MeasureString(txtMessage.Text, txtMessage.Font).Width
+            g.Dispose()
             If iTickWidth > Screen.PrimaryScreen.WorkingArea.Width * 0.6 Then
                 ' Text wider than 60% of the working area makes the form 70% wide.
                 Me.Width = Screen.PrimaryScreen.WorkingArea.Width * 0.7
@@ -155,6 +156,7 @@ Friend Class frmShowMessage
 
             '//Get the prompt height
             iTickHeight = g.MeasureString(txtDetails.Text, txtDetails.Font, txtDetails.Width).Height + txtDetails.Top + Me.Height - Me.GetMDIScaleHeight(Me) + 25
+            g.Dispose()
 
 
             '//If the prompt height + form overhead is less than desktop size
