@@ -204,6 +204,8 @@ Public Class LANLARELButton
         End If
 
         e.Graphics.DrawString(Me.Text, Me.Font, sbrText, rtfBounds, stfFormat)
+        sbrText.Dispose()
+        stfFormat.Dispose()
 
         If mblnHasFocus Then
             'draw the focus rectangle if focused'
@@ -212,6 +214,7 @@ Public Class LANLARELButton
             ' The frame is inset 9 px at the sides and 3 px at the top. On a 90x21 button it is
             ' 72x14 at (9,3).
             e.Graphics.DrawRectangle(pen, 9, 3, Me.Width - 18, Me.Height - 7)
+            pen.Dispose()
         End If
     End Sub
 
