@@ -68,8 +68,8 @@ Public Class LANLARELTabControl
         stfFormat.Alignment = StringAlignment.Center
         stfFormat.LineAlignment = StringAlignment.Center
 
-        ' Only a state of exactly Selected gets the blue image and bold font.
-        If e.State = DrawItemState.Selected Then
+        ' Any state that includes Selected gets the blue image and bold font.
+        If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
             e.Graphics.DrawImage(picBlueTab.Image, _
              New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             fntNormal = New Font(Me.Font, FontStyle.Bold)
@@ -101,15 +101,22 @@ Public Class LANLARELTabControl
                  New RectangleF(0, 0, 100, 19), _
                  GraphicsUnit.Pixel)
             Else
-                graphTemp.FillRectangle( _
-                 New SolidBrush(Me.LANLARELBackColor), _
-                 New RectangleF(e.Bounds.X + e.Bounds.Width + 2, 0, Me.Width * 2, 19))
+                Using brushBack As New SolidBrush(Me.LANLARELBackColor)
+                    graphTemp.FillRectangle( _
+                     brushBack, _
+                     New RectangleF(e.Bounds.X + e.Bounds.Width + 2, 0, Me.Width * 2, 19))
+                End Using
             End If
         End If
 
         ' The 3 px line at y 19 is redrawn after every tab.
         graphTemp.DrawImage(picTabLine.Image, _
          New RectangleF(0, 19, Me.Width, 3))
+
+        graphTemp.Dispose()
+        fntNormal.Dispose()
+        stfFormat.Dispose()
+        brushText.Dispose()
 
     End Sub
 
