@@ -192,7 +192,7 @@ Public Class TORVEDOR_PassedObjectsPlotDevices
     End Sub
     ' Remove:
     Sub Remove(ByVal sFullPath As String)
-        cRows.Remove(sFullPath)
+        cRows.Remove(Path.GetFileName(sFullPath))
     End Sub
     ' Count:
     ReadOnly Property Count() As Integer
@@ -290,7 +290,7 @@ Public Class TORVEDOR_PassedObjectsPlotStyles
     End Sub
     ' Remove:
     Sub Remove(ByVal sFullPath As String)
-        cRows.Remove(sFullPath)
+        cRows.Remove(Path.GetFileName(sFullPath))
     End Sub
     ' Count:
     ReadOnly Property Count() As Integer
