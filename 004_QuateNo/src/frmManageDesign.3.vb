@@ -1,6 +1,8 @@
 Partial Friend Class frmManageDesign
     Inherits Form
 
+    Private oPlotToolTip As ToolTip
+
 #Region "Properties"
     Public Property ParentClass() As TORVEDOR_AutoCAD
         Get
@@ -35,15 +37,20 @@ Partial Friend Class frmManageDesign
         Dim idxDate As Date
         Dim cntRow As Integer
         Dim oPlotRows As TORVEDOR_PassedObjectsPlotRows
-        Dim oToolTip As New ToolTip
+        Dim oToolTip As ToolTip
         Dim sFileName As String
         Dim sBlockText As String
+
+        If oPlotToolTip Is Nothing Then oPlotToolTip = New ToolTip
+        oToolTip = oPlotToolTip
+        oToolTip.RemoveAll()
 
         '=== Make sure a design has been selected before continuing.
         If sDesignKey = "" Then
             sDummy = ShowAlert("No Design specified.  Please select a design a try again.", _
                                "No Design Selected", "OK", "", "", 1, 0)
             Me.Hide()
+            Exit Sub
         End If
         '=== Make sure we loaded the selected design
         If ParentClass.Tables.Design.Design_ID <> sDesignKey Then
@@ -261,8 +268,12 @@ Partial Friend Class frmManageDesign
         ParentClass.Tables.Design.SheetArea.Corner_Top_RightY = CDec(txtTopRightY.Text)
 
         '=== Printable Monochrome Fields
-        ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice = _
-            CType(cboPrintablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+        ' The placeholder row keeps a stored device that is missing from the device list.
+        If cboPrintablePlotter.SelectedIndex <> 0 OrElse _
+            ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice).FileName <> "" Then
+            ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice = _
+                CType(cboPrintablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+        End If
         ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotStyleTable = _
             CType(cboPrintablePlotStyleTable.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
         ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_UsePageSetup = _
@@ -271,8 +282,11 @@ Partial Friend Class frmManageDesign
             chkPrintableDefault.Checked
 
         '=== Viewable Monochrome Fields
-        ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotDevice = _
-            CType(cboViewablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+        If cboViewablePlotter.SelectedIndex <> 0 OrElse _
+            ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotDevice).FileName <> "" Then
+            ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotDevice = _
+                CType(cboViewablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+        End If
         ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotStyleTable = _
             CType(cboViewablePlotStyleTable.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
         ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_UsePageSetup = _
@@ -281,8 +295,11 @@ Partial Friend Class frmManageDesign
             chkViewableDefault.Checked
 
         '=== Printable Color Fields
-        ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotDevice = _
-            CType(cboPrintablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+        If cboPrintablePlotterColor.SelectedIndex <> 0 OrElse _
+            ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotDevice).FileName <> "" Then
+            ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotDevice = _
+                CType(cboPrintablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+        End If
         ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotStyleTable = _
             CType(cboPrintablePlotStyleTableColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
         ParentClass.Tables.Design.PlotDefaults.Printable_Color_UsePageSetup = _
@@ -291,8 +308,11 @@ Partial Friend Class frmManageDesign
             chkPrintableDefaultColor.Checked
 
         '=== Viewable Color Fields
-        ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotDevice = _
-            CType(cboViewablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+        If cboViewablePlotterColor.SelectedIndex <> 0 OrElse _
+            ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotDevice).FileName <> "" Then
+            ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotDevice = _
+                CType(cboViewablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+        End If
         ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotStyleTable = _
             CType(cboViewablePlotStyleTableColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
         ParentClass.Tables.Design.PlotDefaults.Viewable_Color_UsePageSetup = _
@@ -585,6 +605,9 @@ Partial Friend Class frmManageDesign
     Private Sub chkViewableDefault_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkViewableDefault.CheckedChanged
         ' The same rule applies to the viewable defaults.
         If chkViewableDefault.Checked AndAlso chkViewableDefaultColor.Checked Then chkViewableDefaultColor.Checked = False
+    End Sub
+    Private Sub frmManageDesign_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If oPlotToolTip IsNot Nothing Then oPlotToolTip.Dispose()
     End Sub
 #End Region
 End Class
