@@ -55,6 +55,7 @@ Friend Class frmManageSheet
   ''' </summary>
   Private bDefaultsImportedClassDirty As Boolean = False
   Private bFormLoaded As Boolean = False
+  Private oToolTip As ToolTip
 
 #End Region
 
@@ -72,7 +73,9 @@ Friend Class frmManageSheet
     
     Dim iCtr As Integer
 
-    Dim thisToolTip As New ToolTip()
+    If oToolTip IsNot Nothing Then oToolTip.Dispose()
+    oToolTip = New ToolTip()
+    Dim thisToolTip As ToolTip = oToolTip
     txtDesignName.Text = ParentClass.Tables.Design.Design_Name
 
     txtRootFile.Text = ParentClass.Tables.RootFiles.Item(ParentClass.Tables.Sheets.Item(Me.SheetKey).Root_File_ID).Root_File_Path
