@@ -131,7 +131,7 @@ Friend Class frmManagexRef
 
         DBTable.TableName = "Control"
         DBTable.DefaultView.AllowDelete = False
-        DBTable.DefaultView.AllowEdit = False
+        DBTable.DefaultView.AllowEdit = True
         DBTable.DefaultView.AllowNew = False
         dgXref.DataSource = DBTable
 
