@@ -364,10 +364,11 @@ Friend Class frmSelectByType
 
             fraPreview.Tag = sFullFilePath
 
-            Dim g As Graphics = Me.fraPreview.CreateGraphics()
-            ' The bitmap is inset in the frame. The 116x80 frame gives a 106x60 image drawn at
-            ' (5,10).
-            Functions.UI.DWGPreview_PaintBitmap(sFullFilePath, g, Me.fraPreview.Width - 10, Me.fraPreview.Height - 20, 5, 10)
+            Using g As Graphics = Me.fraPreview.CreateGraphics()
+                ' The bitmap is inset in the frame. The 116x80 frame gives a 106x60 image drawn at
+                ' (5,10).
+                Functions.UI.DWGPreview_PaintBitmap(sFullFilePath, g, Me.fraPreview.Width - 10, Me.fraPreview.Height - 20, 5, 10)
+            End Using
         End If
 
     End Sub
