@@ -155,6 +155,9 @@ Public Class QuateNoTests
                                              f.cboPrintablePlotter.SelectedIndex = 2
                                              f.cmbDefaultStatus.SelectedItem = "Draft"
                                              f.btnWindow.PerformClick()
+                                             f.txtBottomLeftX.Select()
+                                             f.txtBottomLeftX.Text = ""
+                                             f.btnOK.Select()
                                              f.btnOK.PerformClick()
                                          End Sub)
         Assert.True(oAcad.ManageDefaults())
@@ -163,6 +166,7 @@ Public Class QuateNoTests
         Assert.Equal("Draft", oDefaults.DefaultStatus)
         Assert.Equal("Window", oDefaults.SheetArea.Sheet_Area)
         Assert.Equal(420D, oDefaults.SheetArea.Corner_Top_RightX)
+        Assert.Equal(0D, oDefaults.SheetArea.Corner_Bottom_LeftX)
     End Sub
 
     <Fact>
