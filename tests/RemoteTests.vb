@@ -162,6 +162,7 @@ Public Class RemoteTests
     Public Sub FolderMenuAddsRenamesAndDeletesFoldersOnTheServer()
         Dim sAfterAdd As String = ""
         Dim sAfterRename As String = ""
+        Dim bDeletedShown As Boolean = False
         OnNextForm(Of frmRemoteSelectByType)(
             Sub(f)
                 ClickNode(f.tvwFolders, "Drawings", MouseButtons.Right)
@@ -174,6 +175,11 @@ Public Class RemoteTests
                 sAfterRename = File.ReadAllText(Path.Combine(sData, "Catalogue.xml"))
                 ClickNode(f.tvwFolders, "Redlines", MouseButtons.Right)
                 f.cmnuDeleteFolder.PerformClick()
+                Try
+                    ClickNode(f.tvwFolders, "Redlines", MouseButtons.Left)
+                    bDeletedShown = True
+                Catch
+                End Try
                 f.btnCancel.PerformClick()
             End Sub)
 
@@ -181,6 +187,7 @@ Public Class RemoteTests
         Assert.Contains("DisplayName=""Markups""", sAfterAdd)
         Assert.Contains("DisplayName=""Redlines""", sAfterRename)
         Assert.DoesNotContain("Redlines", File.ReadAllText(Path.Combine(sData, "Catalogue.xml")))
+        Assert.False(bDeletedShown)
     End Sub
 
     <Fact>

@@ -139,9 +139,9 @@ Namespace Global.DevExpress.XtraTreeList.Nodes
             End Get
         End Property
 
-        ''' <summary>Removes the node, wherever it sits in the tree, with the nodes under it.</summary>
+        ''' <summary>Removes the node, with the nodes under it, when it is in this collection.</summary>
         Public Sub Remove(ByVal oNode As TreeListNode)
-            oTree.RemoveNode(oNode)
+            If oList.Contains(oNode) Then oTree.RemoveNode(oNode)
         End Sub
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
