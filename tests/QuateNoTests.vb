@@ -174,6 +174,9 @@ Public Class QuateNoTests
         UseFreshFolder()
         Dim sID As String = RecordDesign(New TORVEDOR_AutoCAD, "Deck")
         Dim oAcad As New TORVEDOR_AutoCAD
+        oAcad.FileOps.LoadDesignXML(sID)
+        oAcad.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice = "Site Plotter.pc3"
+        oAcad.FileOps.SaveDesignXML()
         OnNextForm(Of frmManageDesign)(Sub(f)
                                            Assert.Equal("Deck", f.txtDesignName.Text)
                                            f.txtDesignName.Text = "Deck West"
@@ -184,6 +187,7 @@ Public Class QuateNoTests
         Dim oAgain As New TORVEDOR_AutoCAD
         oAgain.FileOps.LoadDesignXML(sID)
         Assert.Equal("Deck West", oAgain.Tables.Design.Design_Name)
+        Assert.Equal("Site Plotter.pc3", oAgain.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice)
         oAgain.FileOps.LoadDesignIndexXML()
         Assert.Equal("Deck West", oAgain.Tables.DesignIndex.Documents.Item(sID).Design_Name)
         Assert.Equal("B", oAgain.Tables.DesignIndex.Documents.Item(sID).Design_Revision)
