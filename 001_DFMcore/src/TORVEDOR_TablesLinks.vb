@@ -111,7 +111,8 @@ Public Class TORVEDOR_TablesLinks
         End Get
     End Property
     Public Sub Remove(ByVal sLinkID As String, ByVal sRelationShip As String)
-        dtLinks.Rows.Remove(ItemAsDataRow(sLinkID, sRelationShip))
+        Dim oDataRow As DataRow = ItemAsDataRow(sLinkID, sRelationShip)
+        If Not oDataRow Is Nothing Then dtLinks.Rows.Remove(oDataRow)
     End Sub
     Public Sub RemoveObjectLinks(ByVal sLoadingObjectID_OR_ObjectID As String)
         Dim oRows() As DataRow = Nothing
