@@ -2,8 +2,8 @@ Imports DFMcore
 Imports QuateNo
 
 ''' <summary>
-''' QuateNo's local jobs (Q1-Q10) through TORVEDOR_AutoCAD as the CAD macro uses it, with its dialogs
-''' driven through their controls, then the rules those jobs rest on; D1 at the end.
+''' QuateNo's local commands through TORVEDOR_AutoCAD as the CAD macro uses it, with its dialogs
+''' driven through their controls, then the rules those commands rest on; the format helpers at the end.
 ''' </summary>
 Public Class QuateNoTests
     ''' <summary>
@@ -48,7 +48,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q1_CreatingTheObjectMakesSettingsAndDefaultsWhenMissingAndLoadsThemWhenPresent()
+    Public Sub CreatingTheObjectMakesSettingsAndDefaultsWhenMissingAndLoadsThemWhenPresent()
         UseFreshFolder()
         Dim oAcad As New TORVEDOR_AutoCAD
         Dim sRoot As String = IO.Path.GetFullPath("C:\TORVEDOR Storage")
@@ -64,7 +64,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q2_RecordedDesignIsSavedInDesignXmlAndTheDesignIndex()
+    Public Sub RecordedDesignIsSavedInDesignXmlAndTheDesignIndex()
         UseFreshFolder()
         Dim sID As String = RecordDesign(New TORVEDOR_AutoCAD, "Deck")
         Dim oAcad As New TORVEDOR_AutoCAD
@@ -78,7 +78,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q3_SelectDesignsReturnsTheDesignPicked()
+    Public Sub SelectDesignsReturnsTheDesignPicked()
         UseFreshFolder()
         Dim oAcad As New TORVEDOR_AutoCAD
         RecordDesign(oAcad, "Deck")
@@ -93,7 +93,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q4_SelectSheetsReturnsTheSheetPicked()
+    Public Sub SelectSheetsReturnsTheSheetPicked()
         UseFreshFolder()
         Dim oAcad As New TORVEDOR_AutoCAD
         Dim sID As String = RecordDesign(oAcad, "Deck")
@@ -109,7 +109,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q5_SelectFileSheetPreviewsTheDrawingAndReturnsTheRootFile()
+    Public Sub SelectFileSheetPreviewsTheDrawingAndReturnsTheRootFile()
         UseFreshFolder()
         Dim oAcad As New TORVEDOR_AutoCAD
         Dim sID As String = RecordDesign(oAcad, "Deck")
@@ -128,7 +128,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q6_SelectProjectsReturnsTheProjectPicked()
+    Public Sub SelectProjectsReturnsTheProjectPicked()
         UseFreshFolder()
         Dim oAcad As New TORVEDOR_AutoCAD
         RecordDesign(oAcad, "Deck")
@@ -145,7 +145,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q7_ManageDefaultsSavesTheDefaults()
+    Public Sub ManageDefaultsSavesTheDefaults()
         UseFreshFolder()
         Dim oAcad As New TORVEDOR_AutoCAD
         oAcad.PassedObjects.PlotDeviceList.Add("C:\Plotters\DWF6 ePlot.pc3")
@@ -170,7 +170,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q8_ManageDesignSavesDesignXmlAndSyncsTheDesignIndex()
+    Public Sub ManageDesignSavesDesignXmlAndSyncsTheDesignIndex()
         UseFreshFolder()
         Dim sID As String = RecordDesign(New TORVEDOR_AutoCAD, "Deck")
         Dim oAcad As New TORVEDOR_AutoCAD
@@ -194,7 +194,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q9_ManageSheetSavesTheSheetOfTheLoadedDesign()
+    Public Sub ManageSheetSavesTheSheetOfTheLoadedDesign()
         UseFreshFolder()
         Dim oAcad As New TORVEDOR_AutoCAD
         Dim sID As String = RecordDesign(oAcad, "Deck")
@@ -213,7 +213,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub Q10_ManagexRefsWritesTheGridBackToTheXrefList()
+    Public Sub ManagexRefsWritesTheGridBackToTheXrefList()
         UseFreshFolder()
         Dim oAcad As New TORVEDOR_AutoCAD
         oAcad.PassedObjects.xRefList.Add(New TORVEDOR_TablesXrefsRow With {.xRef_ID = "X1", .Root_File_ID = "R1", .Type = "DWG", .xRef_Path = "C:\Work\site.dwg"})
@@ -293,7 +293,7 @@ Public Class QuateNoTests
     End Sub
 
     <Fact>
-    Public Sub D1_FormatHelpersFormatAsTheMacroAsks()
+    Public Sub FormatHelpersFormatAsTheMacroAsks()
         Dim oVB5 As New TORVEDOR_Functions_VB5
         Assert.Equal("(" & (1234.5).ToString("N2") & ")", oVB5.FormatNumber(-1234.5, 2, TriState.True, TriState.True, TriState.True))
     End Sub
