@@ -10,7 +10,7 @@ Partial Friend Class frmRemoteDownload
     ''' Starts True, so the caller sees "cancelled" unless a path explicitly clears it. Only a
     ''' verified download, or a local copy that already matches, sets it False.
     ''' </summary>
-    Private bFormCalcelled As Boolean = True
+    Private bFormCancelled As Boolean = True
     Private bUserCancelled As Boolean = False
     Private bDisableResume As Boolean = False
     Private bSilentOperation As Boolean = False
@@ -47,7 +47,7 @@ Partial Friend Class frmRemoteDownload
         Get
             'returns false if a download was interuppted before completion
             'returns true if a download was started or finished
-            Return bFormCalcelled
+            Return bFormCancelled
         End Get
     End Property
 
@@ -192,7 +192,7 @@ Partial Friend Class frmRemoteDownload
 
                     'this additional flag variable tells the calling procedure
                     'whether the form reached completion or was prematurley cancelled
-                    bFormCalcelled = False
+                    bFormCancelled = False
                     ' Skips the download. Finally still runs, and no message follows because
                     ' sError is empty.
                     Exit Try
@@ -317,14 +317,14 @@ Partial Friend Class frmRemoteDownload
                             'to download the rest of the file now...
                             bUserCancelled = False
                         Case "Resume Later"
-                            'set the flag bFormCalcelled to true and leave
-                            bFormCalcelled = True
+                            'set the flag bFormCancelled to true and leave
+                            bFormCancelled = True
                             ' The partial file stays on disk. Finally flushes and closes it, and
                             ' the next run offers Resume because it is smaller than the remote
                             ' file.
                             Exit Try
                         Case "Cancel Download"
-                            bFormCalcelled = True
+                            bFormCancelled = True
 
                             'flush and close the file entirely
                             fsLocalFile.Flush()
@@ -389,7 +389,7 @@ Partial Friend Class frmRemoteDownload
             End If
 
             'set the cancelled flag to false to signify completion of the operation...
-            bFormCalcelled = False
+            bFormCancelled = False
 
 #End Region
 
@@ -434,7 +434,7 @@ Partial Friend Class frmRemoteDownload
             End If
 
             'make sure the completed flag is set properly...
-            bFormCalcelled = True
+            bFormCancelled = True
         End If
 
         'close the dialog now so that any areas waiting on it can respond...

@@ -18,7 +18,7 @@ Friend Class frmRemoteUpload
 	''' <summary>
 	''' Starts True so every exit before a successful finalize reports the form as cancelled.
 	''' </summary>
-	Private bFormCalcelled As Boolean = True
+	Private bFormCancelled As Boolean = True
 	Private bUserCancelled As Boolean = False
 	Private bDisableResume As Boolean = False
 	Private bSilentOperation As Boolean = False
@@ -51,7 +51,7 @@ Friend Class frmRemoteUpload
 
 	Public ReadOnly Property FormCancelled() As Boolean
 		Get
-			Return ((bFormCalcelled))
+			Return ((bFormCancelled))
 		End Get
 	End Property
 
@@ -146,7 +146,7 @@ Friend Class frmRemoteUpload
                         End If
                         bUploadSuccess = RemoteDORVODORClient.FileUpload.FinalizeUpload(oFileInfo, oUser)
                         If bUploadSuccess = False Then sError = "Error finializing upload on remote server."
-                        bFormCalcelled = False
+                        bFormCancelled = False
                         bHandlingFile = True
                         ' The file was finalized here, so bHandlingFile makes the check below skip
                         ' the transfer.
@@ -264,11 +264,11 @@ Friend Class frmRemoteUpload
                         Case "Resume Later"
                             ' The partial upload stays on the server so a later run can resume it;
                             ' finalizing is skipped.
-                            bFormCalcelled = True
+                            bFormCancelled = True
                             Exit Try
                         Case "Cancel Upload"
                             RemoteDORVODORClient.FileUpload.CancelUpload(oFileInfo, oUser)
-                            bFormCalcelled = True
+                            bFormCancelled = True
                             Exit Try
                     End Select
                 End If
@@ -288,7 +288,7 @@ Friend Class frmRemoteUpload
             If (sError <> "") Then Exit Try
 
             '---If Here, We Successfully Uploaded the File
-            bFormCalcelled = False
+            bFormCancelled = False
         Catch ex As Exception
             sError = "An unexpected error occurred while uploading file." & vbNewLine
             sError &= DFMex.FormatMessage(ex.Message)
@@ -317,7 +317,7 @@ Friend Class frmRemoteUpload
                 End If
             End If
             ' Any error marks the form as cancelled, even when silent operation hides the message.
-            bFormCalcelled = True
+            bFormCancelled = True
         End If
 
         ' The upload runs from Load, so the dialog closes itself as soon as it ends.

@@ -11,7 +11,7 @@ Friend Class frmManageDefaults
     Private Constants As New DFMcore.TORVEDOR_Constants
     Private ManifestConstants As New PelnoRa.DORVODOR_Proxy_Constants
 
-    Private bFormCalcelled As Boolean = False
+    Private bFormCancelled As Boolean = False
     Private bDFPversion As Boolean = False
 
 #End Region
@@ -29,7 +29,7 @@ Friend Class frmManageDefaults
 
     Public ReadOnly Property FormCancelled() As Boolean
         Get
-            Return bFormCalcelled
+            Return bFormCancelled
         End Get
     End Property
 
@@ -376,7 +376,7 @@ Friend Class frmManageDefaults
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        bFormCalcelled = True
+        bFormCancelled = True
         Me.Hide()
     End Sub
 

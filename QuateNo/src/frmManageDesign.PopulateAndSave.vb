@@ -23,7 +23,7 @@ Partial Friend Class frmManageDesign
     Public ReadOnly Property FormCancelled() As Boolean
         Get
             ' Cancel sets this to True. OK leaves it unchanged.
-            Return bFormCalcelled
+            Return bFormCancelled
         End Get
     End Property
 #End Region
@@ -484,7 +484,7 @@ Partial Friend Class frmManageDesign
         If bDefaultsImportedClassDirty Then
             ParentClass.FileOps.LoadDesignXML(ParentClass.Tables.Design.Design_ID)
         End If
-        bFormCalcelled = True
+        bFormCancelled = True
         ' The form is hidden rather than closed, so the caller can still read FormCancelled.
         Me.Hide()
     End Sub

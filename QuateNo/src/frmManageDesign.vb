@@ -29,7 +29,7 @@ Partial Friend Class frmManageDesign
     ''' <summary>
     ''' These flags start False for every new instance, and nothing in this class resets them.
     ''' </summary>
-    Private bFormCalcelled As Boolean = False
+    Private bFormCancelled As Boolean = False
     Private bDefaultsImportedClassDirty As Boolean = False
     Private bFormLoaded As Boolean = False
 

@@ -41,14 +41,14 @@ Friend Class frmManageSheet
 
   Public ReadOnly Property FormCancelled() As Boolean
     Get
-      Return bFormCalcelled
+      Return bFormCancelled
     End Get
   End Property
   ''' <summary>
   ''' Only btnCancel sets this to True. OK leaves it False, and nothing resets it, so a reused
   ''' instance keeps its last value.
   ''' </summary>
-  Private bFormCalcelled As Boolean = False
+  Private bFormCancelled As Boolean = False
   ''' <summary>
   ''' True once Import Defaults has written the current edits and the defaults into the in-memory
   ''' tables. Cancel uses it to reload the design file and drop those changes.
@@ -328,7 +328,7 @@ Friend Class frmManageSheet
     If bDefaultsImportedClassDirty = True Then
       ParentClass.FileOps.LoadDesignXML(ParentClass.Tables.Design.Design_ID)
     End If
-    bFormCalcelled = True
+    bFormCancelled = True
     ' Hide rather than Close keeps the instance alive, so the caller can read FormCancelled.
     Hide()
   End Sub

@@ -6,7 +6,7 @@ Friend Class frmManagexRef
     ''' <summary>
     ''' Starts as True, so any close other than OK reports the dialog as cancelled.
     ''' </summary>
-    Private bFormCalcelled As Boolean = True
+    Private bFormCancelled As Boolean = True
     Private oxRefList As TORVEDOR_TablesXrefs
     Private Functions As New DFMcore.TORVEDOR_Functions
     Private Constants As DFMcore.TORVEDOR_Constants
@@ -41,7 +41,7 @@ Friend Class frmManagexRef
     End Property
     Public ReadOnly Property FormCancelled() As Boolean
         Get
-            Return bFormCalcelled
+            Return bFormCancelled
         End Get
     End Property
     Public Property xRefList() As TORVEDOR_TablesXrefs
@@ -248,7 +248,7 @@ Friend Class frmManagexRef
         '2. Save new values
         SaveFrmManagexRef()
         '3. Set cancelled to false
-        bFormCalcelled = False
+        bFormCancelled = False
         '4. Hide Form
         Me.Hide()
     End Sub
@@ -256,7 +256,7 @@ Friend Class frmManagexRef
         'Don't need to do anything but set form to cancelled and hide
 
         '1. bCancel = True
-        bFormCalcelled = True
+        bFormCancelled = True
         '2. Hide Form
         Me.Hide()
 
