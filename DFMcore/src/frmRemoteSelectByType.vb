@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports PelnoRa.DORVODOR_LANLAREL_Constants
+Imports PelnoRa.DORVODOR_Proxy_Constants
 Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
 
