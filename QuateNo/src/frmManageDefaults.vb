@@ -358,7 +358,7 @@ Friend Class frmManageDefaults
 
     Private Sub ValidateNumber(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtTopRightY.Validating, txtTopRightX.Validating, txtBottomLeftY.Validating, txtBottomLeftX.Validating
         If CType(sender, Control).Text = "" Then CType(sender, Control).Text = "0"
-        If CType(sender, Control).Text = "" Or IsNumeric(CType(sender, Control).Text) = True Then
+        If IsNumeric(CType(sender, Control).Text) = True Then
             CType(sender, Control).BackColor = System.Drawing.Color.FromKnownColor(System.Drawing.KnownColor.Window)
         Else
             CType(sender, System.Windows.Forms.TextBox).SelectAll()

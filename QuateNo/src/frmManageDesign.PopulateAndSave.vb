@@ -268,12 +268,8 @@ Partial Friend Class frmManageDesign
         ParentClass.Tables.Design.SheetArea.Corner_Top_RightY = CDec(txtTopRightY.Text)
 
         '=== Printable Monochrome Fields
-        ' The placeholder row keeps a stored device that is missing from the device list.
-        If cboPrintablePlotter.SelectedIndex <> 0 OrElse _
-            ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice).FileName <> "" Then
-            ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice = _
-                CType(cboPrintablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-        End If
+        ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice = _
+            SelectedPlotDevice(cboPrintablePlotter, ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotDevice)
         ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_PlotStyleTable = _
             CType(cboPrintablePlotStyleTable.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
         ParentClass.Tables.Design.PlotDefaults.Printable_Monochrome_UsePageSetup = _
@@ -282,11 +278,8 @@ Partial Friend Class frmManageDesign
             chkPrintableDefault.Checked
 
         '=== Viewable Monochrome Fields
-        If cboViewablePlotter.SelectedIndex <> 0 OrElse _
-            ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotDevice).FileName <> "" Then
-            ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotDevice = _
-                CType(cboViewablePlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-        End If
+        ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotDevice = _
+            SelectedPlotDevice(cboViewablePlotter, ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotDevice)
         ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_PlotStyleTable = _
             CType(cboViewablePlotStyleTable.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
         ParentClass.Tables.Design.PlotDefaults.Viewable_Monochrome_UsePageSetup = _
@@ -295,11 +288,8 @@ Partial Friend Class frmManageDesign
             chkViewableDefault.Checked
 
         '=== Printable Color Fields
-        If cboPrintablePlotterColor.SelectedIndex <> 0 OrElse _
-            ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotDevice).FileName <> "" Then
-            ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotDevice = _
-                CType(cboPrintablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-        End If
+        ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotDevice = _
+            SelectedPlotDevice(cboPrintablePlotterColor, ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotDevice)
         ParentClass.Tables.Design.PlotDefaults.Printable_Color_PlotStyleTable = _
             CType(cboPrintablePlotStyleTableColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
         ParentClass.Tables.Design.PlotDefaults.Printable_Color_UsePageSetup = _
@@ -308,11 +298,8 @@ Partial Friend Class frmManageDesign
             chkPrintableDefaultColor.Checked
 
         '=== Viewable Color Fields
-        If cboViewablePlotterColor.SelectedIndex <> 0 OrElse _
-            ParentClass.PassedObjects.PlotDeviceList.Item(ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotDevice).FileName <> "" Then
-            ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotDevice = _
-                CType(cboViewablePlotterColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
-        End If
+        ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotDevice = _
+            SelectedPlotDevice(cboViewablePlotterColor, ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotDevice)
         ParentClass.Tables.Design.PlotDefaults.Viewable_Color_PlotStyleTable = _
             CType(cboViewablePlotStyleTableColor.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
         ParentClass.Tables.Design.PlotDefaults.Viewable_Color_UsePageSetup = _
@@ -374,6 +361,13 @@ Partial Friend Class frmManageDesign
             ParentClass.Tables.Design.AttributeBlocks.Add(sBlockText)
         Next
     End Sub
+    ''' <summary>
+    ''' The placeholder row keeps a stored device that is missing from the device list.
+    ''' </summary>
+    Private Function SelectedPlotDevice(ByVal cboPlotter As ComboBox, ByVal sStoredDevice As String) As String
+        If cboPlotter.SelectedIndex = 0 AndAlso ParentClass.PassedObjects.PlotDeviceList.Item(sStoredDevice).FileName = "" Then Return sStoredDevice
+        Return CType(cboPlotter.SelectedItem, TORVEDOR_PassedObjectsPlotRows).FileName
+    End Function
 #End Region
 #Region "Public Methods"
     ''' <summary>
