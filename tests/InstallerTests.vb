@@ -63,6 +63,10 @@ Public Class InstallerTests
         Dim sInstalled As String = Path.GetFullPath("C:\TORVEDOR Storage\TORVEDOR Install\QuateNo.dll")
         Assert.True(File.Exists(sInstalled))
         Assert.Contains(">" & sInstalled.Replace("\", "/") & "<", File.ReadAllText(sProgIdEntry))
+        ' RegAsm fails on a file that is not an assembly (the CAD folder's empty acad.exe), and
+        ' registering and unregistering report the failure.
+        Assert.False(New AI_Functions().RegisterAssembly(Path.Combine(sCad, "acad.exe")))
+        Assert.False(New AI_Functions().UnRegisterAssembly(Path.Combine(sCad, "acad.exe")))
     End Sub
 
     <Fact>

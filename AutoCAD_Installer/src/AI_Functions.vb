@@ -273,10 +273,10 @@ Friend Class AI_Functions
         Try
             sRegAsmPath = System.IO.Path.Combine(System.Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory(), "RegAsm.exe")
             If System.IO.File.Exists(sRegAsmPath) Then
-                ' Wait=True blocks until RegAsm exits, so the call is complete before this
-                ' returns.
-                iStatus = Shell(sQuote & sRegAsmPath & sQuote & " " & sQuote & sFile & sQuote & " /codebase", AppWinStyle.Hide, True)
-                Return True
+                ' RunHidden waits until RegAsm exits, so the call is complete before this returns.
+                ' RegAsm exits with 0 only when it registered the file.
+                iStatus = RunHidden(sRegAsmPath, sQuote & sFile & sQuote & " /codebase")
+                Return iStatus = 0
             Else
                 Return False
             End If
@@ -295,14 +295,26 @@ Friend Class AI_Functions
         Try
             sRegAsmPath = System.IO.Path.Combine(System.Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory(), "RegAsm.exe")
             If System.IO.File.Exists(sRegAsmPath) Then
-                iStatus = Shell(sQuote & sRegAsmPath & sQuote & " " & sQuote & sFile & sQuote & " /unregister", AppWinStyle.Hide, True)
-                Return True
+                iStatus = RunHidden(sRegAsmPath, sQuote & sFile & sQuote & " /unregister")
+                Return iStatus = 0
             Else
                 Return False
             End If
         Catch ex As Exception
             Return False
         End Try
+    End Function
+    ''' <summary>
+    ''' Runs sProgram without a window, waits for it to exit and returns its exit code.
+    ''' </summary>
+    Private Function RunHidden(ByVal sProgram As String, ByVal sArguments As String) As Integer
+        Dim oStartInfo As New System.Diagnostics.ProcessStartInfo(sProgram, sArguments)
+        oStartInfo.UseShellExecute = False
+        oStartInfo.CreateNoWindow = True
+        Using oProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start(oStartInfo)
+            oProcess.WaitForExit()
+            Return oProcess.ExitCode
+        End Using
     End Function
 
     '##############################################################################################################################################################################
